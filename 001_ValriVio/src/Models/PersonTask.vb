@@ -1,0 +1,89 @@
+Imports System.ComponentModel
+Imports Utility = ValriVio.Common.Utility
+
+Namespace Models
+
+    <DataObject()> _
+    <Serializable()> _
+    Public Class PersonTask : Inherits Common.Model
+
+        Private m_PersonTaskID As Integer = -1
+        Private m_Name As String = "--"
+        Private m_PersonID As Integer = 0
+        Private m_TaskID As Integer = 0
+
+#Region " Constructors "
+
+        Public Sub New()
+
+        End Sub
+
+        Public Sub New( _
+            ByVal PersonTaskID As Integer, _
+            ByVal Name As String, _
+            ByVal PersonID As Integer, _
+            ByVal TaskID As Integer)
+
+            Me.m_PersonTaskID = PersonTaskID
+            Me.m_Name = Name
+            Me.m_PersonID = PersonID
+            Me.m_TaskID = TaskID
+
+        End Sub
+
+#End Region
+
+#Region " Public Properties "
+
+        <System.ComponentModel.DataObjectField(True, True, False)> _
+        Public Property PersonTaskID() As Integer
+            Get
+                Return Me.m_PersonTaskID
+            End Get
+            Set(ByVal Value As Integer)
+                Me.m_PersonTaskID = Value
+            End Set
+        End Property
+
+        Public Overrides Property Name() As String
+            Get
+                Return Me.m_Name
+            End Get
+            Set(ByVal Value As String)
+                Me.m_Name = Value
+            End Set
+        End Property
+
+        Public Property PersonID() As Integer
+            Get
+                Return Me.m_PersonID
+            End Get
+            Set(ByVal Value As Integer)
+                Me.m_PersonID = Value
+            End Set
+        End Property
+
+        Public Property TaskID() As Integer
+            Get
+                Return Me.m_TaskID
+            End Get
+            Set(ByVal Value As Integer)
+                Me.m_TaskID = Value
+            End Set
+        End Property
+
+#End Region
+
+#Region " Read-Only Properties "
+
+        Public Overrides ReadOnly Property PrimaryID() As Integer
+            Get
+                Return Me.m_PersonTaskID
+            End Get
+        End Property
+
+#End Region
+
+    End Class
+
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Common.Helpers
+Public Delegate Sub CollectionChange(ByVal index As Integer, ByVal value As Object)
+Public Delegate Sub CollectionClear()
+End Namespace

@@ -1,0 +1,64 @@
+Imports ValriVio.Gui.Grids
+Imports System.Globalization
+
+
+Namespace Controls.Lists
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class UserList
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Me.PrintDialog1 = New System.Windows.Forms.PrintDialog
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(UserList))
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Me.UsersGrid1 = New ValriVio.Gui.Grids.UsersGrid
+        CType(Me.UsersGrid1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.UsersGrid1.AllowDrop = True
+        Me.UsersGrid1.AllowUserToAddRows = False
+        Me.UsersGrid1.AllowUserToDeleteRows = False
+        Me.UsersGrid1.AllowUserToResizeRows = False
+        DataGridViewCellStyle1.BackColor = System.Drawing.Color.LemonChiffon
+        DataGridViewCellStyle1.ForeColor = System.Drawing.Color.Black
+        DataGridViewCellStyle1.FormatProvider = New CultureInfo("en-US")
+        Me.UsersGrid1.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
+        resources.ApplyResources(Me.UsersGrid1, "UsersGrid1")
+        Me.UsersGrid1.Name = "UsersGrid1"
+        Me.UsersGrid1.ReadOnly = True
+        Me.UsersGrid1.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.None
+        Me.UsersGrid1.RowHeadersVisible = False
+        DataGridViewCellStyle2.BackColor = System.Drawing.Color.White
+        DataGridViewCellStyle2.FormatProvider = New CultureInfo("en-US")
+        Me.UsersGrid1.RowsDefaultCellStyle = DataGridViewCellStyle2
+        Me.UsersGrid1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        '
+        'UserList
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+    End Sub
+    Friend WithEvents UsersGrid1 As UsersGrid
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+
+End Class
+End Namespace

@@ -1,0 +1,67 @@
+Imports ValriVio.Managers
+Imports ValriVio.EventArgs
+
+Namespace Forms.Projects
+Public Class FrmEdit
+
+    ' resources
+    Private m_ResourceManager As New System.Resources.ResourceManager("ValriVio.Localize", System.Reflection.Assembly.GetExecutingAssembly)
+
+    ' variables
+    Private m_ActiveProject As Business.Project
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
+#Region " --- overrides --- "
+
+    Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
+
+        ' in order to check that the user took the time to input the name, we would rather rely on
+        ' a string comparison as opposed to checking length
+        If Not txtProjectName.Text.Trim = String.Empty Then
+
+            Dim id As Integer = -1
+
+            ' create a new Project object
+            Dim project As New Business.Project
+            With project
+                .ProjectID = id
+                .Name = txtProjectName.Text.Trim
+                .Description = txtDescription.Text.Trim
+                .DateCreated = Date.Now
+            End With
+
+            ' update this object into the database
+            ProjectManager.Update(project)
+
+            ' Update gives no return value, so success is judged only by ProjectID ending up
+            ' positive. It was set to -1 just before the call.
+            If (project.ProjectID > 0) Then
+                Me.DialogResult = Windows.Forms.DialogResult.OK
+            Else
+                MessageBox.Show(m_ResourceManager.GetString("Unable_to_add_project"))
+                ' btnOk's DialogResult is OK, which would close the form after this handler.
+                ' Setting None here keeps the dialog open.
+                Me.DialogResult = Windows.Forms.DialogResult.None
+            End If
+        Else
+            ' A blank or whitespace-only name also keeps the dialog open, with no message.
+            Me.DialogResult = Windows.Forms.DialogResult.None
+        End If
+    End Sub
+
+    Public Sub Databind(ByVal e As ProjectEventArgs)
+        m_ActiveProject = e.Project
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+
+#End Region
+
+End Class
+End Namespace

@@ -1,0 +1,8 @@
+Namespace Forms.Projects
+''' <summary>
+''' This form has no code; its only setup is InitializeComponent.
+''' </summary>
+Public Class FrmList
+
+End Class
+End Namespace

@@ -1,0 +1,3 @@
+Friend Interface IReport
+    Sub Generate()
+End Interface

@@ -1,0 +1,171 @@
+Imports ValriVio.Business
+Imports ValriVio.Common
+Imports ValriVio.Common.Reporting
+Imports System.Text.RegularExpressions
+
+Namespace Servers
+Friend NotInheritable Class Server
+
+    Friend Shared Sub Initialize()
+        Server.InitializeHandlers()
+    End Sub
+
+
+    Private Shared Sub InitializeHandlers()
+
+        AddHandler DataHandler.CreateCredential, AddressOf OnAddCredentials
+        AddHandler DataHandler.RequestCredentials, AddressOf OnRequestCredentials
+        AddHandler DataHandler.RequestDataRow, AddressOf OnRequestDataRow
+        AddHandler DataHandler.RequestDataset, AddressOf OnRequestDataset
+        AddHandler DataHandler.RequestDataTable, AddressOf OnRequestDataTable
+        AddHandler DataHandler.RequestInsert, AddressOf OnRequestInsert
+        AddHandler DataHandler.RequestScalar, AddressOf OnRequestScalar
+        AddHandler DataHandler.RequestUpdate, AddressOf OnRequestUpdate
+        AddHandler DataHandler.UpdateCredentials, AddressOf OnUpdateCredentials
+        AddHandler DataHandler.RequestUser, AddressOf OnRequestUser
+
+    End Sub
+
+
+    Private Shared Sub OnRequestUser(ByRef e As DataRequestEventArgs)
+        Try
+
+            Dim _User As User = MyCache.CurrentUser
+
+            If IsNothing(_User) Then
+
+                Dim row As DataRow
+                Dim builder As New Text.StringBuilder
+
+                builder.Append("SELECT * FROM [Users]")
+
+                Dim rows As DataTable
+
+                rows = Host.GetDataTable(builder.ToString)
+
+                row = rows.Rows(0)
+
+                _User = New User()
+                _User.UserID = Utility.NullToZero(row(Columns.User.UserID))
+                _User.DateStamp = Utility.NullToDate(row(Columns.User.DateStamp))
+                _User.Email = Utility.NullToString(row(Columns.User.Email))
+                _User.IsLocked = Utility.NullToBool(row(Columns.User.IsLocked))
+                _User.Name = Utility.NullToString(row(Columns.User.Name))
+
+                MyCache.StoreUser(_User)
+
+            End If
+
+            e = New DataRequestEventArgs(DataLayerResult.Successfull, _User)
+
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Shared Sub OnAddCredentials(ByRef e As DataRequestEventArgs)
+        Try
+            If Not Host.IsReady Then Throw New Exception
+            Dim SqlString As String, Pattern As String, Critea As String
+
+            SqlString = e.Request
+            Pattern = "(\[Password\])='(.+?)'"
+            Critea = Regex.Match(SqlString, Pattern).Groups(2).ToString
+
+            e.Data = Host.Insert(Critea, True)
+        Catch ex As Exception
+            e.Cancel = True
+        End Try
+    End Sub
+
+    Private Shared Sub OnRequestCredentials(ByRef e As DataRequestEventArgs)
+        Try
+            If Not Host.IsReady Then Throw New Exception
+            Dim UserTable As String, Selection As String
+
+            UserTable = e.Request.Split("|")(0).TrimEnd(" ")
+            Selection = e.Request.Split("|")(1).TrimStart(" ")
+
+            Dim builder As New Text.StringBuilder
+
+            builder.Append("SELECT * FROM [Users] WHERE ")
+            builder.Append(UserTable)
+            builder.Append(" AND " & Selection)
+
+            Dim sqlString = builder.ToString
+            Dim Rows As DataTable
+
+            Rows = Host.GetDataTable(sqlString)
+            If Rows.Rows.Count > 0 Then
+
+                Dim row As DataRow
+
+                row = Rows.Rows(0)
+                If IsNothing(row) Then
+                    Rows = Nothing
+                Else
+                    Dim User As New User()
+                    User.UserID = Utility.NullToZero(row(Columns.User.UserID))
+                    User.DateStamp = Utility.NullToDate(row(Columns.User.DateStamp))
+                    User.Email = Utility.NullToString(row(Columns.User.Email))
+                    User.IsLocked = Utility.NullToBool(row(Columns.User.IsLocked))
+                    User.Name = Utility.NullToString(row(Columns.User.Name))
+
+                    MyCache.StoreUser(User)
+
+                    e.Data = Rows.DataSet
+
+                End If
+
+            End If
+
+        Catch ex As Exception
+            e.Cancel = True
+        End Try
+    End Sub
+
+
+    Private Shared Sub OnRequestDataRow(ByRef e As DataRequestEventArgs)
+        e.Data = Host.GetDataRow(e.Request)
+    End Sub
+
+
+    Private Shared Sub OnRequestDataset(ByRef e As DataRequestEventArgs)
+        e.Data = Host.GetDataSet(e.Request)
+    End Sub
+
+
+    Private Shared Sub OnRequestDataTable(ByRef e As DataRequestEventArgs)
+        e.Data = Host.GetDataTable(e.Request)
+    End Sub
+
+
+    Private Shared Sub OnRequestInsert(ByRef e As DataRequestEventArgs)
+        e.Data = Host.Insert(e.Request, e.IsIndentity)
+    End Sub
+
+
+    Private Shared Sub OnRequestScalar(ByRef e As DataRequestEventArgs)
+        e.Data = Host.GetScalar(e.Request)
+    End Sub
+
+
+    Private Shared Sub OnRequestUpdate(ByRef e As DataRequestEventArgs)
+        e.Data = Host.Update(e.Request)
+    End Sub
+
+    Private Shared Sub OnUpdateCredentials(ByRef e As DataRequestEventArgs)
+        Try
+            If Not Host.IsReady Then Throw New Exception
+            Dim SqlString As String, Pattern As String, Selection As String
+
+            SqlString = e.Request
+            Pattern = "(\[Password\])='(.+?)'"
+            Selection = Regex.Match(SqlString, Pattern).Groups(2).ToString
+
+            e.Data = Host.Update(Selection)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+End Class
+End Namespace

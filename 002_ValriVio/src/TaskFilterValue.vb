@@ -1,0 +1,5 @@
+Public Enum TaskFilterValue
+    AllTasks
+    OpenTasks
+    MyTasks
+End Enum
