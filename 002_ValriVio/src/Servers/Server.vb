@@ -56,7 +56,7 @@ Friend NotInheritable Class Server
 
             End If
 
-            e = New DataRequestEventArgs(DataLayerResult.Successfull, _User)
+            e = New DataRequestEventArgs(DataLayerResult.Success, _User)
 
         Catch ex As Exception
         End Try
