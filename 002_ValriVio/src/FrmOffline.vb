@@ -91,9 +91,9 @@ Public Class FrmOffline
 
     End Sub
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If Me.clbProjects.CheckedItems.Count > 0 Then
-            Dim selectAllEncountered As Boolean = True
+            Dim selectAllEncountered As Boolean = False
             ' Starting at 1 leaves the (All) row out of the projects processed.
             For i As Integer = 1 To Me.clbProjects.Items.Count - 1
 

@@ -23,22 +23,18 @@ Public Class FrmEdit
         ' a string comparison as opposed to checking length
         If Not txtProjectName.Text.Trim = String.Empty Then
 
-            Dim id As Integer = -1
-
-            ' create a new Project object
-            Dim project As New Business.Project
+            ' the opened project takes the new name and description
+            Dim project As Business.Project = m_ActiveProject
             With project
-                .ProjectID = id
                 .Name = txtProjectName.Text.Trim
                 .Description = txtDescription.Text.Trim
-                .DateCreated = Date.Now
             End With
 
             ' update this object into the database
             ProjectManager.Update(project)
 
-            ' Update gives no return value, so success is judged only by ProjectID ending up
-            ' positive. It was set to -1 just before the call.
+            ' Update gives no return value, so success is judged only by the opened project's
+            ' ProjectID being positive.
             If (project.ProjectID > 0) Then
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
@@ -55,6 +51,8 @@ Public Class FrmEdit
 
     Public Sub Databind(ByVal e As ProjectEventArgs)
         m_ActiveProject = e.Project
+        txtProjectName.Text = m_ActiveProject.Name
+        txtDescription.Text = m_ActiveProject.Description
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
