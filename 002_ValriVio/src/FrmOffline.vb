@@ -70,7 +70,8 @@ Public Class FrmOffline
         ' and ticking a project clears (All), so the two are never left ticked together.
         If e.Index = 0 AndAlso e.NewValue = CheckState.Checked Then
 
-            For Each index In Me.clbProjects.CheckedIndices
+            ' A copy: each untick changes CheckedIndices, which Mono won't go on enumerating.
+            For Each index In New ArrayList(Me.clbProjects.CheckedIndices)
                 If index <> 0 Then Me.clbProjects.SetItemCheckState(index, CheckState.Unchecked)
             Next
 
