@@ -192,7 +192,7 @@ Namespace Managers
 				Dim sb As New StringBuilder()
 				sb.Append("DELETE * FROM [Categories] WHERE ")
 				sb.Append(" [CategoryID]=" & CategoryID.ToString)
-				DataHandler.GetDataTable(sb.ToString)
+				DataHandler.Update(sb.ToString)
 			Catch ex As Exception
 			End Try
 		End Sub
@@ -206,7 +206,7 @@ Namespace Managers
 			Dim sb As New StringBuilder()
 			sb.Append("DELETE * FROM [Categories] WHERE ")
 			sb.Append(WhereSQL)
-			DataHandler.GetDataTable(sb.ToString)
+			DataHandler.Update(sb.ToString)
 		End Sub
 
 #End Region

@@ -146,7 +146,7 @@ Namespace Managers
                 Dim sb As New StringBuilder
                 sb.Append("DELETE * FROM [CostTypes] WHERE ")
                 sb.Append(" [CostTypeID]=" + CostTypeID.ToString)
-                DataHandler.GetDataTable(sb.ToString)
+                DataHandler.Update(sb.ToString)
             Catch ex As Exception
             End Try
         End Sub
@@ -159,7 +159,7 @@ Namespace Managers
             Dim sb As New StringBuilder
             sb.Append("DELETE * FROM [CostTypes] WHERE ")
             sb.Append(WhereSQL)
-            DataHandler.GetDataTable(sb.ToString)
+            DataHandler.Update(sb.ToString)
         End Sub
 
 #End Region

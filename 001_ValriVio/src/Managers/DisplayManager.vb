@@ -154,7 +154,7 @@ Namespace Managers
                 Dim sb As New StringBuilder
                 sb.Append("DELETE * FROM [Displays] WHERE ")
                 sb.Append(" [DisplayID]=" + DisplayID.ToString)
-                DataHandler.GetDataTable(sb.ToString)
+                DataHandler.Update(sb.ToString)
             Catch ex As Exception
             End Try
         End Sub
@@ -167,7 +167,7 @@ Namespace Managers
             Dim sb As New StringBuilder
             sb.Append("DELETE * FROM [Displays] WHERE ")
             sb.Append(WhereSQL)
-            DataHandler.GetDataTable(sb.ToString)
+            DataHandler.Update(sb.ToString)
         End Sub
 
 #End Region

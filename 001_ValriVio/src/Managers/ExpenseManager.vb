@@ -185,7 +185,7 @@ Public Shared Sub Delete(ByVal ExpenseID As Integer)
 		Dim sql As StringBuilder = New StringBuilder
 		sql.Append("DELETE * FROM [Expenses] WHERE ")
 		sql.Append(" [ExpenseID]=" + ExpenseID.ToString())
-		DataHandler.GetDataTable(sql.ToString())
+		DataHandler.Update(sql.ToString())
 	Catch ex As Exception
 	End Try
 End Sub
@@ -196,7 +196,7 @@ Public Shared Sub DeleteWhere(ByVal WhereSQL As String)
 	Dim sql As StringBuilder = New StringBuilder
 	sql.Append("DELETE * FROM [Expenses] WHERE ")
 	sql.Append(WhereSQL)
-	DataHandler.GetDataTable(sql.ToString())
+	DataHandler.Update(sql.ToString())
 End Sub
 
 Public Shared Function Count() As Integer

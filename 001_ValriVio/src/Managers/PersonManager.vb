@@ -145,7 +145,7 @@ Public Shared Sub Delete(ByVal PersonID As Integer)
 		Dim sql As StringBuilder = New StringBuilder
 		sql.Append("DELETE * FROM [Persons] WHERE ")
 		sql.Append(" [PersonID]=" + PersonID.ToString())
-		DataHandler.GetDataTable(sql.ToString())
+		DataHandler.Update(sql.ToString())
 	Catch ex As Exception
 	End Try
 End Sub
@@ -156,7 +156,7 @@ Public Shared Sub DeleteWhere(ByVal WhereSQL As String)
 	Dim sql As StringBuilder = New StringBuilder
 	sql.Append("DELETE * FROM [Persons] WHERE ")
 	sql.Append(WhereSQL)
-	DataHandler.GetDataTable(sql.ToString())
+	DataHandler.Update(sql.ToString())
 End Sub
 
 

@@ -184,7 +184,7 @@ Namespace Managers
                 Dim strSQL As New StringBuilder()
                 strSQL.Append("DELETE * FROM [PersonTasks] WHERE ")
                 strSQL.Append(" [PersonTaskID]=" + PersonTaskID.ToString())
-                DataHandler.GetDataTable(strSQL.ToString())
+                DataHandler.Update(strSQL.ToString())
             Catch ex As Exception
             End Try
         End Sub
@@ -198,7 +198,7 @@ Namespace Managers
             Dim strSQL As New StringBuilder()
             strSQL.Append("DELETE * FROM [PersonTasks] WHERE ")
             strSQL.Append(WhereSQL)
-            DataHandler.GetDataTable(strSQL.ToString())
+            DataHandler.Update(strSQL.ToString())
         End Sub
         ''' <summary>
         ''' Returns a count from the PersonTasks table.

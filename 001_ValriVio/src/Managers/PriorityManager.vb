@@ -119,7 +119,7 @@ Public NotInheritable Class PriorityManager
             sql.Append("DELETE * FROM [Priorities] WHERE ")
             sql.Append(" [PriorityID]=" & PriorityID.ToString)
             Dim dt As DataTable
-            dt = DataHandler.GetDataTable(sql.ToString)
+            DataHandler.Update(sql.ToString)
         Catch ex As System.Exception
         End Try
     End Sub
@@ -130,7 +130,7 @@ Public NotInheritable Class PriorityManager
         sql.Append("DELETE * FROM [Priorities] WHERE ")
         sql.Append(WhereSQL)
         Dim dt As DataTable
-        dt = DataHandler.GetDataTable(sql.ToString)
+        DataHandler.Update(sql.ToString)
     End Sub
 
     <DataObjectMethod(DataObjectMethodType.Select, False)> _

@@ -212,7 +212,7 @@ Public NotInheritable Class ProjectManager
 			Dim strSQL As New StringBuilder()
 			strSQL.Append("DELETE * FROM [Projects] WHERE ")
 			strSQL.Append(" [ProjectID]=" + ProjectID.ToString )
-			DataHandler.GetDataTable(strSQL.ToString())
+			DataHandler.Update(strSQL.ToString())
 		Catch ex As Exception
 		End Try
 	End Sub
@@ -224,7 +224,7 @@ Public NotInheritable Class ProjectManager
 		Dim strSQL As New StringBuilder()
 		strSQL.Append("DELETE * FROM [Projects] WHERE ")
 		strSQL.Append( WhereSQL )
-		DataHandler.GetDataTable(strSQL.ToString())
+		DataHandler.Update(strSQL.ToString())
 	End Sub
 #End Region
 

@@ -203,7 +203,7 @@ Public NotInheritable Class StateManager
 
             SQL.Append(" [StateID]=" & StateID.ToString)
 
-            Dim result As DataTable = DataHandler.GetDataTable(SQL.ToString)
+            DataHandler.Update(SQL.ToString)
 
         Catch ex As Exception
 
@@ -220,7 +220,7 @@ Public NotInheritable Class StateManager
 
         SQL.Append(WhereSQL)
 
-        Dim result As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        DataHandler.Update(SQL.ToString)
 
     End Sub
 

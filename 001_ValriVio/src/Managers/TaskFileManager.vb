@@ -218,7 +218,7 @@ Public NotInheritable Class TaskFileManager
 
             SQL.Append(" [TaskFileID]=" & TaskFileID.ToString)
 
-            Dim result As DataTable = DataHandler.GetDataTable(SQL.ToString)
+            DataHandler.Update(SQL.ToString)
 
         Catch ex As Exception
 
@@ -235,7 +235,7 @@ Public NotInheritable Class TaskFileManager
 
         SQL.Append(WhereSQL)
 
-        Dim result As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        DataHandler.Update(SQL.ToString)
 
     End Sub
 

@@ -295,7 +295,7 @@ Namespace Managers
 				sb.Append(" [TaskID]=" & TaskID.ToString())
 				
 				Dim dt As DataTable
-				dt = DataHandler.GetDataTable(sb.ToString())
+				DataHandler.Update(sb.ToString())
 			Catch ex as Exception
 			End Try
 		End Sub
@@ -308,7 +308,7 @@ Namespace Managers
 			sb.Append(WhereSQL)
 				
 			Dim dt As DataTable
-			dt = DataHandler.GetDataTable(sb.ToString())
+			DataHandler.Update(sb.ToString())
 		End Sub
 		
 #Region " Child Collections "

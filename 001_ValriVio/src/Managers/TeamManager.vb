@@ -227,7 +227,7 @@ Namespace Managers
         Dim strSQL As New StringBuilder
         strSQL.Append("DELETE * FROM [Teams] WHERE ")
         strSQL.Append(" [TeamID]=" & TeamID.ToString)
-        DataHandler.GetDataTable(strSQL.ToString)
+        DataHandler.Update(strSQL.ToString)
       Catch ex As Exception
         '//swallow
       End Try
@@ -238,7 +238,7 @@ Namespace Managers
       Dim strSQL As New StringBuilder
       strSQL.Append("DELETE * FROM [Teams] WHERE ")
       strSQL.Append(WhereSQL)
-      DataHandler.GetDataTable(strSQL.ToString)
+      DataHandler.Update(strSQL.ToString)
     End Sub
 
 #End Region

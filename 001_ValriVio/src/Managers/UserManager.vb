@@ -252,7 +252,7 @@ Namespace Managers
                 sbSQL.Append("DELETE * FROM [Users] WHERE ")
                 sbSQL.Append(" [UserID]=" & UserID.ToString)
 
-                DataHandler.GetDataTable(sbSQL.ToString)
+                DataHandler.Update(sbSQL.ToString)
 
             Catch ex As Exception
 
@@ -275,7 +275,7 @@ Namespace Managers
             sbSQL.Append("DELETE * FROM [Users] WHERE ")
             sbSQL.Append(WhereSQL)
 
-            DataHandler.GetDataTable(sbSQL.ToString)
+            DataHandler.Update(sbSQL.ToString)
 
         End Sub
 

@@ -1,6 +1,7 @@
 Namespace Servers
 Friend Class DbSingletonFactorySql
   Private Shared _instance As DbSingletonFactorySql = New DbSingletonFactorySql
+  Private _Provider As System.Data.Common.DbProviderFactory
 
   Private Sub New()
     InitializeClass()
@@ -13,23 +14,23 @@ Friend Class DbSingletonFactorySql
   End Property
 
   Private Sub InitializeClass()
-
+    _Provider = System.Data.Common.DbProviderFactories.GetFactory(System.Configuration.ConfigurationManager.ConnectionStrings("dbTeam").ProviderName)
   End Sub
 
   Public Function CreateConnection() As System.Data.IDbConnection
-    Return New System.Data.SqlClient.SqlConnection
+    Return _Provider.CreateConnection()
   End Function
 
   Public Function CreateCommand() As System.Data.IDbCommand
-    Return New System.Data.SqlClient.SqlCommand
+    Return _Provider.CreateCommand()
   End Function
 
   Public Function CreateDataReader(ByVal command As System.Data.IDbCommand) As System.Data.IDataReader
-    Return CType(command, System.Data.SqlClient.SqlCommand).ExecuteReader()
+    Return command.ExecuteReader()
   End Function
 
   Public Function CreateDataAdapter() As System.Data.IDbDataAdapter
-    Return New System.Data.SqlClient.SqlDataAdapter
+    Return _Provider.CreateDataAdapter()
   End Function
 End Class
 End Namespace

@@ -49,7 +49,7 @@ Friend NotInheritable Class Host
     Dim tmpConstruction As New System.Data.Common.DbConnectionStringBuilder
 
     Application.DoEvents()
-    _ConnectionString = "data source=.\SQLEXPRESS;Integrated Security=SSPI;AttachDBFilename=|DataDirectory|dbTeam.mdf;User Instance=true"
+    _ConnectionString = System.Configuration.ConfigurationManager.ConnectionStrings("dbTeam").ConnectionString
 
     _Factory = DbSingletonFactorySql.Instance 'Select SQL factory
 
