@@ -35,15 +35,116 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub TaskRoundTripsThroughItsManager()
-        Dim task As New Business.Task With {.Summary = "It's done", .Datestamp = #3/5/2010 1:04:05 PM#, .IsDeleted = True, .Progress = 12.5}
+        ' Each call below opens its own connection, so every read is the next connection's.
+        Dim task As New Business.Task With {.Summary = "It's done", .Datestamp = #12/31/2009 11:00:00 PM#, .IsDeleted = True, .Progress = 12.5}
         Dim id As Integer = TaskManager.Insert(task)
         Assert.True(id > 0)
-
         Dim back As Business.Task = TaskManager.GetByPrimaryKey(id)
         Assert.Equal("It's done", back.Summary)
-        Assert.Equal(#3/5/2010 1:04:05 PM#, back.Datestamp)
+        Assert.Equal(#12/31/2009 11:00:00 PM#, back.Datestamp)
         Assert.True(back.IsDeleted)
         Assert.Equal(12.5, back.Progress)
+
+        back.Summary = "Reopened"
+        back.IsDeleted = False
+        TaskManager.Update(back)
+        Dim second As Integer = TaskManager.Insert(New Business.Task With {.Summary = "Next", .Datestamp = #1/2/2010#})
+        Assert.Equal("Reopened", TaskManager.GetTasksWhere("[IsDeleted]='False' AND [TaskID]=" & id).Single.Summary)
+        Assert.Equal("Next", TaskManager.GetTaskTableWhere("[TaskID]=" & second).Item(0).Summary)
+        Assert.Equal(2, TaskManager.GetAllTasks.Count)
+        Assert.Equal(2, TaskManager.Count)
+        Assert.Equal(1, TaskManager.CountByDate(#1/1/2010#, #1/3/2010#))
+        Assert.Equal(2, TaskManager.CountByDate(#12/31/2009#, #1/3/2010#))
+
+        TaskManager.Delete(id)
+        TaskManager.DeleteWhere("[Summary]='Next'")
+        Assert.Equal(0, TaskManager.Count)
+    End Sub
+
+    <Fact>
+    Public Sub EveryKindKeepsItsRecordsAndRelatedLists()
+        Dim task As Integer = TaskManager.Insert(New Business.Task With {.Summary = "Task"})
+        Dim cost As Integer = CostTypeManager.Insert(New Business.CostType With {.Name = "Travel"})
+        Dim expense As Integer = ExpenseManager.Insert(New Business.Expense With {.Name = "Train", .Amount = 9.5, .CostTypeID = cost, .TaskID = task})
+        Dim person As Integer = PersonManager.Insert(New Business.Person With {.Name = "Ann"})
+        Dim team As Integer = TeamManager.Insert(New Business.Team With {.Name = "Blue", .Description = "d"})
+        PersonTaskManager.Insert(New Business.PersonTask With {.Name = "pt", .PersonID = person, .TaskID = task})
+        PersonTeamManager.Insert(New Business.PersonTeam With {.Name = "pm", .PersonID = person, .TeamID = team})
+        TaskFileManager.Insert(New Business.TaskFile With {.Name = "spec", .FileURL = "/tmp/spec.txt", .TaskID = task})
+
+        Assert.Equal("Bug", CategoryManager.GetByPrimaryKey(CategoryManager.Insert(New Business.Category With {.Name = "Bug"})).Name)
+        Assert.Equal("Wall", DisplayManager.GetByPrimaryKey(DisplayManager.Insert(New Business.Display With {.Name = "Wall", .Description = "d"})).Name)
+        Assert.Equal("Low", PriorityManager.GetByPrimaryKey(PriorityManager.Insert(New Business.Priority With {.Name = "Low"})).Name)
+        Assert.Equal("Held", StateManager.GetByPrimaryKey(StateManager.Insert(New Business.State With {.Name = "Held"})).Name)
+        Assert.Equal("Side", ProjectManager.GetByPrimaryKey(ProjectManager.Insert(New Business.Project With {.Name = "Side"})).Name)
+        Assert.Equal("bob", UserManager.GetByPrimaryKey(UserManager.Insert(New Business.User With {.Name = "bob"})).Name)
+        Assert.Equal(9.5, ExpenseManager.GetByPrimaryKey(expense).Amount)
+        Assert.Equal("Train", CostTypeManager.GetExpenses(CostTypeManager.GetByPrimaryKey(cost)).Single.Name)
+        Dim t As Business.Task = TaskManager.GetByPrimaryKey(task)
+        Assert.Equal("Train", TaskManager.GetExpenses(t).Single.Name)
+        Assert.Equal(person, TaskManager.GetPersonTasks(t).Single.PersonID)
+        Assert.Equal("/tmp/spec.txt", TaskManager.GetTaskFiles(t).Single.FileURL)
+        Assert.Equal(team, PersonTeamManager.GetPersonTeamsByPersonID(person).Single.TeamID)
+        Assert.Equal("Task", UserManager.GetTasks(UserManager.GetByPrimaryKey(1)).Single.Summary)
+    End Sub
+
+    <Fact>
+    Public Sub CacheLoadsOnceUntilInvalidatedAndKnowsTheSignedInUser()
+        Dim states As List(Of Business.State) = Cache.AllStates
+        Assert.Equal({"Open", "Closed", "Deferred", "In Progress", "Completed"}, states.Select(Function(s) s.Name))
+        Assert.Equal({"Major", "Medium", "Minor"}, Cache.AllPriorities.Select(Function(p) p.Name))
+        StateManager.Insert(New Business.State With {.Name = "Held"})
+        Assert.Same(states, Cache.AllStates)
+        Cache.Invalidate(Domains.States)
+        Assert.Equal(6, Cache.AllStates.Count)
+
+        Assert.Equal("admin", Cache.User.Name)
+        Assert.Equal(1, Cache.User.UserID)
+    End Sub
+
+    <Fact>
+    Public Sub TaskAndProjectReachTheirRelatedRecords()
+        Dim parent As Integer = TaskManager.Insert(New Business.Task With {.Summary = "Parent", .ProjectID = 1, .StateID = 4, .PriorityID = 2, .UserID = 1})
+        TaskManager.Insert(New Business.Task With {.Summary = "Child", .ProjectID = 1, .ParentID = parent})
+        Dim task As Business.Task = TaskManager.GetByPrimaryKey(parent)
+        Assert.Equal("My Project", task.Project.Name)
+        Assert.Equal("In Progress", task.State.Name)
+        Assert.Equal("Medium", task.Priority.Name)
+        Assert.Equal("admin", task.User.Name)
+        Assert.Equal("General", task.Category.Name)
+        Assert.Equal("Child", task.Children.Single.Summary)
+        Assert.Equal("Parent", task.Children.Single.Parent.Summary)
+
+        Dim project As Business.Project = ProjectManager.GetByPrimaryKey(1)
+        Assert.Equal("Default", project.Display.Name)
+        Assert.Equal("My Team", project.Team.Name)
+        Assert.Equal(2, project.Tasks.Count)
+        project.RemoveAllTasks()
+        Assert.Empty(project.Tasks)
+    End Sub
+
+    <Fact>
+    Public Sub EventArgsFromAnIdLoadTheRecordAndItsFilter()
+        Dim id As Integer = TaskManager.Insert(New Business.Task With {.Summary = "Found"})
+        Dim e As New EventArgs.TaskEventArgs(id)
+        Assert.Equal("Found", e.Task.Summary)
+        Assert.Equal("[TaskID]=" & id, e.Filter)
+        Dim p As New EventArgs.ProjectEventArgs(1)
+        Assert.Equal("My Project", p.Project.Name)
+        Assert.Equal("[ProjectID]=1", p.Filter)
+    End Sub
+
+    <Fact>
+    Public Sub CredentialsLogInOnlyWithTheRightPassword()
+        Dim user As Business.User = UserManager.GetCredentials("admin", "admin")
+        Assert.Equal(1, user.UserID)
+        Assert.True(user.IsAdministrator)
+        Assert.Equal("admin", MyCache.CurrentUser.Name)
+
+        ' No row matches, so the handler answers nothing and GetCredentials fails on the missing table.
+        MyCache.StoreUser(Nothing)
+        Assert.Throws(Of NullReferenceException)(Function() UserManager.GetCredentials("admin", "wrong"))
+        Assert.Null(MyCache.CurrentUser)
     End Sub
 
 End Class
