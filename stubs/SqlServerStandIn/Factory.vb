@@ -32,10 +32,12 @@ Public NotInheritable Class Factory
       If CLng(cmd.ExecuteScalar()) > 0 Then Return
       Dim builder As New DbConnectionStringBuilder With {.ConnectionString = connection.ConnectionString}
       Dim schema As String = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, CStr(builder("Schema"))))
-      ' SQLite numbers a column declared INTEGER PRIMARY KEY itself; bit columns keep the text
-      ' 'True'/'False' the program writes (Mono.Data.Sqlite reads such text in a bit column as False).
+      ' SQLite numbers a column declared INTEGER PRIMARY KEY itself; text compares without case as
+      ' in SQL Server's default collation; bit columns keep the text 'True'/'False' the program
+      ' writes (Mono.Data.Sqlite reads such text in a bit column as False).
       schema = Regex.Replace(schema, "\s+IDENTITY\(1,\s*1\)", "", RegexOptions.IgnoreCase)
-      cmd.CommandText = Regex.Replace(schema, "\bbit\b", "nvarchar(5)", RegexOptions.IgnoreCase)
+      schema = Regex.Replace(schema, "\bbit\b", "nvarchar(5)", RegexOptions.IgnoreCase)
+      cmd.CommandText = Regex.Replace(schema, "nvarchar\(\d+\)", "$0 COLLATE NOCASE", RegexOptions.IgnoreCase)
       cmd.ExecuteNonQuery()
     End Using
   End Sub
