@@ -209,6 +209,32 @@ Namespace Gui.Components
         End If
     End Sub
 
+    Private Sub WmNccalcsize(ByRef m As System.Windows.Forms.Message)
+
+        ' The base computes the client area first; the themed border is then taken from it.
+        MyBase.WndProc(m)
+
+        If Not (RenderWithVisualStyles) Then Exit Sub
+
+        ' LParam points at a RECT or at NCCALCSIZE_PARAMS, whose first member is that RECT.
+        Dim windowRect As NativeMethods.RECT = CType(Runtime.InteropServices.Marshal.PtrToStructure(m.LParam, GetType(NativeMethods.RECT)), NativeMethods.RECT)
+        Dim contentRect As New NativeMethods.RECT()
+        Dim themeHandle As IntPtr = NativeMethods.OpenThemeData(Handle, "EDIT")
+        Dim hDC As IntPtr = NativeMethods.GetWindowDC(Handle)
+
+        If NativeMethods.GetThemeBackgroundContentRect(themeHandle, hDC, 1, 1, windowRect, contentRect) = 0 Then
+            ' borderRect keeps the band outside the theme's content area for WmNcpaint.
+            borderRect.Left = contentRect.Left - windowRect.Left
+            borderRect.Top = contentRect.Top - windowRect.Top
+            borderRect.Right = windowRect.Right - contentRect.Right
+            borderRect.Bottom = windowRect.Bottom - contentRect.Bottom
+            Runtime.InteropServices.Marshal.StructureToPtr(contentRect, m.LParam, False)
+        End If
+
+        NativeMethods.CloseThemeData(themeHandle)
+        NativeMethods.ReleaseDC(Handle, hDC)
+    End Sub
+
     Private Function VisualStylesEnabled() As Boolean
         ' Checks for Windows themed visual styles present and enabled.
         ' Use .NET Framework method if using framework 2.0.
@@ -328,7 +354,7 @@ Namespace Gui.Components
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub TextboxTextChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TextboxTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Triggered whenever the user type in the content area.
         ' Notification goes to the Note Control who will take
         ' appropriate action.
@@ -711,7 +737,7 @@ Namespace Gui.Components
         MyBase.Undo()
     End Sub
 
-    Public Delegate Sub SendEditorDirtyEventEventHandler(ByVal sender As Object, ByVal e As EventArgs)
+    Public Delegate Sub SendEditorDirtyEventEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
 
 
 #Region " Special Handling of RichtextBOX"
