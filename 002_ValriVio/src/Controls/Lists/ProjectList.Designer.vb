@@ -48,13 +48,23 @@ Partial Class ProjectList
         DataGridViewCellStyle2.FormatProvider = New System.Globalization.CultureInfo("en-US")
         Me.ProjectsGrid1.RowsDefaultCellStyle = DataGridViewCellStyle2
         Me.ProjectsGrid1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.cmiNew = New System.Windows.Forms.ToolStripMenuItem(resources.GetString("cmiNew.Text"), Nothing, AddressOf cmiNew_Click)
+        Me.cmiOpen = New System.Windows.Forms.ToolStripMenuItem(resources.GetString("cmiOpen.Text"), Nothing, AddressOf cmiOpen_Click)
+        Me.cmiDelete = New System.Windows.Forms.ToolStripMenuItem(resources.GetString("cmiDelete.Text"), Nothing, AddressOf cmiDelete_Click)
+        Me.cmiSelectAll = New System.Windows.Forms.ToolStripMenuItem(resources.GetString("cmiSelectAll.Text"), Nothing, AddressOf cmiSelectAll_Click)
+        Me.cmiPrint = New System.Windows.Forms.ToolStripMenuItem(resources.GetString("cmiPrint.Text"), Nothing, AddressOf cmiPrint_Click)
+        Me.ProjectsGrid1.ContextMenuStrip = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.ProjectsGrid1.ContextMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmiNew, Me.cmiOpen, Me.cmiDelete, Me.cmiSelectAll, Me.cmiPrint})
         '
         'ProjectList
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.ProjectsGrid1)
+        CType(Me.ProjectsGrid1, System.ComponentModel.ISupportInitialize).EndInit()
     End Sub
     Friend WithEvents ProjectsGrid1 As ValriVio.Gui.Grids.ProjectsGrid
     Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend cmiNew, cmiOpen, cmiDelete, cmiSelectAll, cmiPrint As System.Windows.Forms.ToolStripMenuItem
 
 End Class
 End Namespace

@@ -113,14 +113,14 @@ Public Class ProjectList
         ' after a later choice, so CreateNew fills in all of them. Other domains keep the current
         ' filter and only rebind.
         Select Case e.Domain
-            Case Domains.Display
+            Case Domains.Displays
                 m_Display = CType(e, DisplayEventArgs).Display
                 ' A display with DisplayID 7 gives the condition DisplayIDColumn & "=7".
                 m_Filter = Columns.Project.DisplayIDColumn & "=" & m_Display.DisplayID.ToString
-            Case Domains.Project
+            Case Domains.Projects
                 m_Project = CType(e, ProjectEventArgs).Project
                 m_Filter = Columns.Project.ProjectIDColumn & "=" & m_Project.ProjectID.ToString
-            Case Domains.Team
+            Case Domains.Teams
                 m_Team = CType(e, TeamEventArgs).Team
                 m_Filter = Columns.Project.TeamIDColumn & "=" & m_Team.TeamID.ToString
         End Select

@@ -114,20 +114,20 @@ Public Class TaskList
         ' choice. CreateNew fills in whichever category, priority, project and state are set.
         ' Other domains keep the current filter and only rebind.
         Select Case e.Domain
-            Case Domains.Category
+            Case Domains.Categories
                 m_Category = CType(e, CategoryEventArgs).Category
                 ' A category with CategoryID 4 gives the condition CategoryIDColumn & "=4".
                 m_Filter = Columns.Task.CategoryIDColumn & "=" & m_Category.CategoryID.ToString
-            Case Domains.Priority
+            Case Domains.Priorities
                 m_Priority = CType(e, PriorityEventArgs).Priority
                 m_Filter = Columns.Task.PriorityIDColumn & "=" & m_Priority.PriorityID.ToString
-            Case Domains.Project
+            Case Domains.Projects
                 m_Project = CType(e, ProjectEventArgs).Project
                 m_Filter = Columns.Task.ProjectIDColumn & "=" & m_Project.ProjectID.ToString
-            Case Domains.State
+            Case Domains.States
                 m_State = CType(e, StateEventArgs).State
                 m_Filter = Columns.Task.StateIDColumn & "=" & m_State.StateID.ToString
-            Case Domains.User
+            Case Domains.Users
                 m_User = CType(e, UserEventArgs).User
                 m_Filter = Columns.Task.UserIDColumn & "=" & m_User.UserID.ToString
         End Select

@@ -52,13 +52,23 @@ Partial Class UserList
         DataGridViewCellStyle2.FormatProvider = New CultureInfo("en-US")
         Me.UsersGrid1.RowsDefaultCellStyle = DataGridViewCellStyle2
         Me.UsersGrid1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.cmiNew = New System.Windows.Forms.ToolStripMenuItem(resources.GetString("cmiNew.Text"), Nothing, AddressOf cmiNew_Click)
+        Me.cmiOpen = New System.Windows.Forms.ToolStripMenuItem(resources.GetString("cmiOpen.Text"), Nothing, AddressOf cmiOpen_Click)
+        Me.cmiDelete = New System.Windows.Forms.ToolStripMenuItem(resources.GetString("cmiDelete.Text"), Nothing, AddressOf cmiDelete_Click)
+        Me.cmiSelectAll = New System.Windows.Forms.ToolStripMenuItem(resources.GetString("cmiSelectAll.Text"), Nothing, AddressOf cmiSelectAll_Click)
+        Me.cmiPrint = New System.Windows.Forms.ToolStripMenuItem(resources.GetString("cmiPrint.Text"), Nothing, AddressOf cmiPrint_Click)
+        Me.UsersGrid1.ContextMenuStrip = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.UsersGrid1.ContextMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmiNew, Me.cmiOpen, Me.cmiDelete, Me.cmiSelectAll, Me.cmiPrint})
         '
         'UserList
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.UsersGrid1)
+        CType(Me.UsersGrid1, System.ComponentModel.ISupportInitialize).EndInit()
     End Sub
     Friend WithEvents UsersGrid1 As UsersGrid
     Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend cmiNew, cmiOpen, cmiDelete, cmiSelectAll, cmiPrint As System.Windows.Forms.ToolStripMenuItem
 
 End Class
 End Namespace

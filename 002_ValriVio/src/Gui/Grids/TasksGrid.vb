@@ -65,6 +65,13 @@ Public Class TasksGrid
         RaiseEvent DataTableChanged(Me, m_TaskTable)
     End Sub
 
+    ''' <summary>Each bound row carries its typed row in Tag, which the lists' Open and Delete read.</summary>
+    Private Sub Grid_DataBindingComplete(ByVal sender As Object, ByVal e As DataGridViewBindingCompleteEventArgs) Handles Me.DataBindingComplete
+        For Each row As DataGridViewRow In Me.Rows
+            row.Tag = CType(row.DataBoundItem, DataRowView).Row
+        Next
+    End Sub
+
     Private m_Filter As String = ""
 
     Public Property Filter() As String

@@ -46,5 +46,12 @@ Public Class UsersGrid
         Me.DataSource = o
     End Sub
 
+    ''' <summary>Each bound row carries its typed row in Tag, which the lists' Open and Delete read.</summary>
+    Private Sub Grid_DataBindingComplete(ByVal sender As Object, ByVal e As DataGridViewBindingCompleteEventArgs) Handles Me.DataBindingComplete
+        For Each row As DataGridViewRow In Me.Rows
+            row.Tag = CType(row.DataBoundItem, DataRowView).Row
+        Next
+    End Sub
+
 End Class
 End Namespace
