@@ -20,11 +20,12 @@ Public Class DataGridPrinter
     End Sub
 
     ''' <summary>
-    ''' Draws the header and as many rows as fit on the page; returns True while rows remain.
+    ''' Draws the header and as many rows as fit on the page (the drawing area less a half-inch
+    ''' margin) and the page number; returns True while rows remain.
     ''' </summary>
     Public Function DrawDataGridView(ByVal g As Graphics) As Boolean
-        Dim page As PageSettings = m_Document.DefaultPageSettings
-        Dim area As New RectangleF(page.Margins.Left, page.Margins.Top, page.Bounds.Width - page.Margins.Left - page.Margins.Right, page.Bounds.Height - page.Margins.Top - page.Margins.Bottom)
+        Dim area As RectangleF = g.VisibleClipBounds
+        area.Inflate(-50, -50)
         Dim columns As New List(Of DataGridViewColumn)
         Dim total As Single = 0
         For Each column As DataGridViewColumn In m_Grid.Columns
@@ -40,7 +41,7 @@ Public Class DataGridPrinter
             y += height
             RowCount += 1
         Loop
-        g.DrawString(PageNumber.ToString, font, Brushes.Black, area.Left, area.Bottom - height)
+        g.DrawString(m_Document.DocumentName & " - " & PageNumber.ToString, font, Brushes.Black, area.Left, area.Bottom - height)
         Return RowCount < m_Grid.Rows.Count
     End Function
 

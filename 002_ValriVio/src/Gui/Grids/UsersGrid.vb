@@ -46,8 +46,8 @@ Public Class UsersGrid
         Me.DataSource = o
     End Sub
 
-    ''' <summary>Each bound row carries its typed row in Tag, which the lists' Open and Delete read.</summary>
-    Private Sub Grid_DataBindingComplete(ByVal sender As Object, ByVal e As DataGridViewBindingCompleteEventArgs) Handles Me.DataBindingComplete
+    ''' <summary>Each bound row, after binding or sorting, carries its typed row in Tag for the lists' Open and Delete.</summary>
+    Private Sub TagRows() Handles Me.DataBindingComplete, Me.Sorted
         For Each row As DataGridViewRow In Me.Rows
             row.Tag = CType(row.DataBoundItem, DataRowView).Row
         Next
