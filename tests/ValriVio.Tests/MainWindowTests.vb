@@ -111,7 +111,6 @@ Public Class MainWindowTests
         TaskManager.Insert(New Models.Task With {.Name = "Check", .Summary = "Check", .CategoryID = 2, .PriorityID = 2, .ProjectID = 2, .StateID = 2, .UserID = 2})
         Dim grid As DataGridView = Open(m_Main.tabTasks)
         Dim list As Controls.Lists.TaskList = m_Main.TaskList1
-        list.Databind()
         Assert.Equal({"Check", "Write"}, Names(grid))
         For Each e As Common.EventArgs In New Common.EventArgs() {New CategoryEventArgs(New Category With {.CategoryID = 2}),
                 New PriorityEventArgs(New Priority With {.PriorityID = 2}), New ProjectEventArgs(New Project With {.ProjectID = 2}),
@@ -134,20 +133,19 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub UsersListSortsNarrowsSelectsDeletesAndPrints()
-        Dim ann As Integer = UserManager.Insert(New Models.User With {.Name = "ann", .FullName = "Ann", .Email = "", .Password = "secret"})
+        Dim aaron As Integer = UserManager.Insert(New Models.User With {.Name = "aaron", .FullName = "Aaron", .Email = "", .Password = "secret"})
         Dim grid As DataGridView = Open(m_Main.tabUsers)
         Dim list As Controls.Lists.UserList = m_Main.UserList1
-        list.Databind()
-        Assert.Equal({"admin", "ann"}, Names(grid))
-        list.Databind(New UserEventArgs(New User With {.UserID = ann}))
-        Assert.Equal({"ann"}, Names(grid))
+        Assert.Equal({"aaron", "admin"}, Names(grid))
+        list.Databind(New UserEventArgs(New User With {.UserID = aaron}))
+        Assert.Equal({"aaron"}, Names(grid))
         list.Reload("")
         PrintsTheRows(grid, list.cmiPrint)
 
         grid.ClearSelection()
         list.cmiSelectAll.PerformClick()
         Assert.Equal(2, grid.SelectedRows.Count)
-        grid.Rows(0).Selected = False
+        grid.Rows(1).Selected = False
         list.cmiDelete.PerformClick()
         Assert.Equal({"admin"}, Names(grid))
     End Sub
