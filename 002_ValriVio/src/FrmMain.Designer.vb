@@ -24,6 +24,7 @@ Partial Class FrmMain
     Private Sub InitializeComponent()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip
         Me.mnuFile = New System.Windows.Forms.ToolStripMenuItem("&File")
+        Me.mnuOffline = New System.Windows.Forms.ToolStripMenuItem("Work &Offline...")
         Me.mnuExit = New System.Windows.Forms.ToolStripMenuItem("E&xit")
         Me.TabControl1 = New System.Windows.Forms.TabControl
         Me.tabProjects = New System.Windows.Forms.TabPage("Projects")
@@ -36,6 +37,7 @@ Partial Class FrmMain
         '
         'MenuStrip1
         '
+        Me.mnuFile.DropDownItems.Add(Me.mnuOffline)
         Me.mnuFile.DropDownItems.Add(Me.mnuExit)
         Me.MenuStrip1.Items.Add(Me.mnuFile)
         '
@@ -62,6 +64,7 @@ Partial Class FrmMain
     End Sub
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOffline As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents tabProjects As System.Windows.Forms.TabPage

@@ -227,6 +227,7 @@ Public Class ProjectList
             f.Databind(New ProjectEventArgs(pProject))
 
             f.ShowDialog()
+            Me.Databind()
         Catch ex As Exception
         End Try
     End Sub
