@@ -40,10 +40,13 @@ Public Class ProjectDialogTests
         Ui.WhenShown(Of Forms.Projects.FrmAdd)(Sub(f)
                                                    f.txtProjectName.Text = "  "
                                                    f.btnOk.PerformClick()
-                                                   blankKeptOpen = f.DialogResult = DialogResult.None AndAlso ProjectManager.GetAllProjects.Count = 3
-                                                   f.txtProjectName.Text = "Gamma"
-                                                   f.txtDescription.Text = "Third"
-                                                   f.btnOk.PerformClick()
+                                                   ' Still shown at the next tick: the blank name kept it open.
+                                                   Ui.WhenShown(Of Forms.Projects.FrmAdd)(Sub(g)
+                                                                                              blankKeptOpen = ProjectManager.GetAllProjects.Count = 3
+                                                                                              g.txtProjectName.Text = "Gamma"
+                                                                                              g.txtDescription.Text = "Third"
+                                                                                              g.btnOk.PerformClick()
+                                                                                          End Sub)
                                                End Sub)
         Using boxes As New MessageBoxAnswers
             m_Main.ProjectList1.cmiNew.PerformClick()
@@ -62,9 +65,11 @@ Public Class ProjectDialogTests
                                                     shown = f.txtProjectName.Text & "/" & f.txtDescription.Text
                                                     f.txtProjectName.Text = ""
                                                     f.btnOk.PerformClick()
-                                                    blankKeptOpen = f.DialogResult = DialogResult.None
-                                                    f.txtProjectName.Text = "Aleph"
-                                                    f.btnOk.PerformClick()
+                                                    Ui.WhenShown(Of Forms.Projects.FrmEdit)(Sub(g)
+                                                                                                blankKeptOpen = True
+                                                                                                g.txtProjectName.Text = "Aleph"
+                                                                                                g.btnOk.PerformClick()
+                                                                                            End Sub)
                                                 End Sub)
         Using boxes As New MessageBoxAnswers
             m_Main.ProjectList1.cmiOpen.PerformClick()

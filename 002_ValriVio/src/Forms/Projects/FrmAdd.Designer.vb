@@ -35,7 +35,7 @@ Partial Class FrmAdd
         Me.btnOk.AccessibleName = resources.GetString("btnOk.AccessibleName")
         Me.btnOk.Anchor = CType(resources.GetObject("btnOk.Anchor"), System.Windows.Forms.AnchorStyles)
         Me.btnOk.BackgroundImage = CType(resources.GetObject("btnOk.BackgroundImage"), System.Drawing.Image)
-        Me.btnOk.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnOk.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnOk.Dock = CType(resources.GetObject("btnOk.Dock"), System.Windows.Forms.DockStyle)
         Me.btnOk.Enabled = CType(resources.GetObject("btnOk.Enabled"), Boolean)
         Me.btnOk.FlatStyle = CType(resources.GetObject("btnOk.FlatStyle"), System.Windows.Forms.FlatStyle)

@@ -24,8 +24,8 @@ Public Class FrmAdd
                 Me.DialogResult = DialogResult.OK
             Else
                 MessageBox.Show(m_ResourceManager.GetString("Unable_to_add_project"))
-                ' btnOk is designed with DialogResult OK, so without resetting to None the dialog
-                ' would close despite the failed save.
+                ' btnOk's own DialogResult is None (Mono closes a dialog as soon as it turns OK), so
+                ' only a save closes the dialog; None keeps it open after the failed save.
                 Me.DialogResult = DialogResult.None
             End If
         Else

@@ -39,8 +39,8 @@ Public Class FrmEdit
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else
                 MessageBox.Show(m_ResourceManager.GetString("Unable_to_add_project"))
-                ' btnOk's DialogResult is OK, which would close the form after this handler.
-                ' Setting None here keeps the dialog open.
+                ' btnOk's own DialogResult is None (Mono closes a dialog as soon as it turns OK), so
+                ' only a save closes the dialog; None keeps it open.
                 Me.DialogResult = Windows.Forms.DialogResult.None
             End If
         Else
