@@ -24,6 +24,7 @@ Public Class FrmAdd
                 ' The value returned by Insert is stored as UserID on the same object the caller
                 ' passed to Databind.
                 CType(m_ActiveUser, ValriVio.Models.User).UserID = ValriVio.Managers.UserManager.Insert(CType(m_ActiveUser, ValriVio.Models.User))
+                ValriVio.Common.Cache.Invalidate(ValriVio.Common.Domains.Users)
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
             Else

@@ -25,14 +25,19 @@ Public Class FrmEdit
     '= Form Behaviour
     '========================================================================
     Private Sub EditUserForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        txtUserName.Text = m_ActiveUser.Name
+        txtUserFullName.Text = m_ActiveUser.FullName
+        txtUserEmail.Text = m_ActiveUser.Email
+        cbAdministrator.Checked = m_ActiveUser.IsAdministrator
+        cbLocked.Checked = m_ActiveUser.IsLocked
     End Sub
 
     '========================================================================
     '= Form Logic
     '========================================================================
     Public Sub Databind(ByVal e As UserEventArgs)
-        ' Must run before Accept is clicked, or m_ActiveUser is Nothing. Only the user is stored;
-        ' the controls are not filled here.
+        ' Must run before the form is shown, or m_ActiveUser is Nothing. Only the user is stored;
+        ' Load fills the controls from it.
         m_ActiveUser = e.User
         Exit Sub
     End Sub
@@ -58,15 +63,12 @@ Public Class FrmEdit
                 ' if password is default -> DO NOT update for security reasons.
                 If txtPassword.Text <> DefaultPassword Then
                     .Password = txtPassword.Text
-                Else
-                    ' The mask text is never saved as a password; an empty Password goes to Update
-                    ' instead.
-                    .Password = String.Empty
                 End If
 
                 Managers.UserManager.Update(m_ActiveUser)
+                Cache.Invalidate(Domains.Users)
 
-                If .UserID <> MyCache.CurrentUser.UserID Then
+                If .UserID = MyCache.CurrentUser.UserID Then
                     MyCache.CurrentUser.IsLocked = cbLocked.Checked
                 End If
 
