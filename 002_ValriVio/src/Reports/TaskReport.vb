@@ -205,7 +205,7 @@ Namespace Reports
             col22.CellType = CellTypeEnum.StringType
             Row.Cells.Add(col22)
             col3 = New Cell
-            col3.Value = task.Category.Name.ToString
+            If task.Category IsNot Nothing Then col3.Value = task.Category.Name.ToString
             col3.CellType = CellTypeEnum.StringType
             Row.Cells.Add(col3)
             col6 = New Cell
@@ -237,7 +237,7 @@ Namespace Reports
             col13.CellType = CellTypeEnum.StringType
             Row.Cells.Add(col13)
             col14 = New Cell
-            col14.Value = task.Parent.Name.ToString
+            If task.Parent IsNot Nothing Then col14.Value = task.Parent.Name.ToString
             col14.CellType = CellTypeEnum.StringType
             Row.Cells.Add(col14)
             col15 = New Cell
