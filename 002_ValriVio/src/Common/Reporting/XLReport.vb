@@ -31,17 +31,17 @@ Public MustInherit Class XLReport
         Using w As XmlWriter = XmlWriter.Create(fileName, New XmlWriterSettings With {.Indent = True})
             w.WriteStartDocument()
             w.WriteProcessingInstruction("mso-application", "progid=""Excel.Sheet""")
-            w.WriteStartElement("Workbook", SpreadsheetNs)
+            w.WriteStartElement("", "Workbook", SpreadsheetNs)
             w.WriteAttributeString("xmlns", "ss", Nothing, SpreadsheetNs)
             For Each sheet As Sheet In Me.Workbook.Worksheets
-                w.WriteStartElement("Worksheet", SpreadsheetNs)
-                w.WriteAttributeString("Name", SpreadsheetNs, sheet.Name)
-                w.WriteStartElement("Table", SpreadsheetNs)
+                w.WriteStartElement("", "Worksheet", SpreadsheetNs)
+                w.WriteAttributeString("ss", "Name", SpreadsheetNs, sheet.Name)
+                w.WriteStartElement("", "Table", SpreadsheetNs)
                 Dim headings As New Row(-1)
                 For Each col As Column In sheet.Table.Columns
-                    w.WriteStartElement("Column", SpreadsheetNs)
-                    w.WriteAttributeString("Index", SpreadsheetNs, col.Index.ToString)
-                    w.WriteAttributeString("Width", SpreadsheetNs, col.Width.ToString)
+                    w.WriteStartElement("", "Column", SpreadsheetNs)
+                    w.WriteAttributeString("ss", "Index", SpreadsheetNs, col.Index.ToString)
+                    w.WriteAttributeString("ss", "Width", SpreadsheetNs, col.Width.ToString)
                     w.WriteEndElement()
                     headings.Cells.Add(New Cell With {.Value = col.Name, .CellType = CellTypeEnum.StringType})
                 Next
@@ -58,14 +58,14 @@ Public MustInherit Class XLReport
 
     ''' <summary>Writes the row at its place below the headings; a cell without a value stays empty.</summary>
     Private Shared Sub WriteRow(ByVal w As XmlWriter, ByVal r As Row)
-        w.WriteStartElement("Row", SpreadsheetNs)
-        w.WriteAttributeString("Index", SpreadsheetNs, (r.Index + 2).ToString)
+        w.WriteStartElement("", "Row", SpreadsheetNs)
+        w.WriteAttributeString("ss", "Index", SpreadsheetNs, (r.Index + 2).ToString)
         For Each c As Cell In r.Cells
-            w.WriteStartElement("Cell", SpreadsheetNs)
+            w.WriteStartElement("", "Cell", SpreadsheetNs)
             If c.Value IsNot Nothing Then
-                w.WriteStartElement("Data", SpreadsheetNs)
-                w.WriteAttributeString("Type", SpreadsheetNs, c.CellType.ToString.Replace("Type", ""))
-                w.WriteString(If(c.CellType = CellTypeEnum.BooleanType, If(CBool(c.Value), "1", "0"), c.Value))
+                w.WriteStartElement("", "Data", SpreadsheetNs)
+                w.WriteAttributeString("ss", "Type", SpreadsheetNs, c.CellType.ToString.Replace("Type", ""))
+                w.WriteString(c.Value)
                 w.WriteEndElement()
             End If
             w.WriteEndElement()
