@@ -40,6 +40,13 @@ Public Class ProjectsGrid
 
     End Sub
 
+    ''' <summary>Each bound row, after binding or sorting, carries its typed row in Tag for the lists' Open and Delete.</summary>
+    Private Sub TagRows() Handles Me.DataBindingComplete, Me.Sorted
+        For Each row As DataGridViewRow In Me.Rows
+            row.Tag = CType(row.DataBoundItem, DataRowView).Row
+        Next
+    End Sub
+
 #End Region
 
 End Class
