@@ -25,6 +25,8 @@ Partial Class FrmMain
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip
         Me.mnuFile = New System.Windows.Forms.ToolStripMenuItem("&File")
         Me.mnuExit = New System.Windows.Forms.ToolStripMenuItem("E&xit")
+        Me.mnuReports = New System.Windows.Forms.ToolStripMenuItem("&Reports")
+        Me.mnuTaskReport = New System.Windows.Forms.ToolStripMenuItem("&Task Report")
         Me.TabControl1 = New System.Windows.Forms.TabControl
         Me.tabProjects = New System.Windows.Forms.TabPage("Projects")
         Me.tabTasks = New System.Windows.Forms.TabPage("Tasks")
@@ -38,6 +40,8 @@ Partial Class FrmMain
         '
         Me.mnuFile.DropDownItems.Add(Me.mnuExit)
         Me.MenuStrip1.Items.Add(Me.mnuFile)
+        Me.mnuReports.DropDownItems.Add(Me.mnuTaskReport)
+        Me.MenuStrip1.Items.Add(Me.mnuReports)
         '
         'TabControl1
         '
@@ -63,6 +67,8 @@ Partial Class FrmMain
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReports As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTaskReport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents tabProjects As System.Windows.Forms.TabPage
     Friend WithEvents tabTasks As System.Windows.Forms.TabPage
