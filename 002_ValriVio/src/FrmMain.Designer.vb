@@ -24,6 +24,7 @@ Partial Class FrmMain
     Private Sub InitializeComponent()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip
         Me.mnuFile = New System.Windows.Forms.ToolStripMenuItem("&File")
+        Me.mnuUsers = New System.Windows.Forms.ToolStripMenuItem("&Users...")
         Me.mnuExit = New System.Windows.Forms.ToolStripMenuItem("E&xit")
         Me.mnuReports = New System.Windows.Forms.ToolStripMenuItem("&Reports")
         Me.mnuTaskReport = New System.Windows.Forms.ToolStripMenuItem("&Task Report")
@@ -38,6 +39,7 @@ Partial Class FrmMain
         '
         'MenuStrip1
         '
+        Me.mnuFile.DropDownItems.Add(Me.mnuUsers)
         Me.mnuFile.DropDownItems.Add(Me.mnuExit)
         Me.MenuStrip1.Items.Add(Me.mnuFile)
         Me.mnuReports.DropDownItems.Add(Me.mnuTaskReport)
@@ -66,6 +68,7 @@ Partial Class FrmMain
     End Sub
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUsers As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuReports As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuTaskReport As System.Windows.Forms.ToolStripMenuItem

@@ -9,6 +9,8 @@ Namespace My
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
             Servers.Server.Initialize()
+            ' The signed-in user the forms read (MyCache): Server's user request takes the first user.
+            Common.DataHandler.GetUser()
             Me.MainForm = Global.ValriVio.FrmMain
         End Sub
 

@@ -179,7 +179,8 @@ Public Class UserList
             Dim User As New Business.User
             Dim Frm As New Forms.Users.FrmAdd
             Frm.Databind(New UserEventArgs(User))
-            Frm.ShowDialog()
+            If Frm.ShowDialog() = DialogResult.OK Then Databind()
+            Frm.Dispose()
         Catch ex As Exception
         End Try
     End Sub
@@ -197,6 +198,7 @@ Public Class UserList
             Dim Usr As New Business.User(User)
             Frm.Databind(New UserEventArgs(Usr))
             Frm.ShowDialog()
+            Frm.Dispose()
             Databind()
             ' Clears the first row's selection so only the restored row stays selected.
             UsersGrid1.Rows(0).Selected = False

@@ -134,6 +134,8 @@ Public Class FrmList
 
             'Display the form
             Dim result As DialogResult = editForm.ShowDialog
+            ' Disposed here: on Mono a dialog left to the finalizer takes the program down with it.
+            editForm.Dispose()
 
             'If the user clicked OK, update will have occured, therefore refresh the list
             If result = Windows.Forms.DialogResult.OK Then
@@ -168,6 +170,7 @@ Public Class FrmList
         ' The add form receives a new, empty User to fill in.
         addForm.Databind(New EventArgs.UserEventArgs(New User))
         Dim result As DialogResult = addForm.ShowDialog
+        addForm.Dispose()
 
         'If the user clicked OK, an insert will have been successful, therefore refresh the list
         If result = Windows.Forms.DialogResult.OK Then
