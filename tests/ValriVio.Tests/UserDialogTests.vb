@@ -128,43 +128,94 @@ Public Class UserDialogTests
         Assert.Equal({"ann Smith", "secret"}, {kept.FullName, kept.Password})
     End Sub
 
+    ''' <summary>Fills the Add User dialog, once shown, with a valid user and clicks Add.</summary>
+    Private Shared Sub AddsBob()
+        Ui.WhenShown(Of FrmAdd)(Sub(a)
+                                    a.txtUserName.Text = "bob"
+                                    a.txtPassword.Text = "pw1"
+                                    a.txtConfirmPassword.Text = "pw1"
+                                    a.txtUserFullName.Text = "Bob Builder"
+                                    a.txtUserEmail.Text = "bob@example.com"
+                                    a.btnAdd.PerformClick()
+                                End Sub)
+    End Sub
+
+    ''' <summary>On Mono a dialog left undisposed after a message box can bring the process down here.</summary>
+    Private Shared Sub CollectForms()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
+
     <Fact>
     Public Sub UsersDialogListsFullNamesAddsEditsAndCloses()
         NewUser("ann")
         UserManager.GetCredentials("admin", "admin")
         Dim seen As New List(Of String())
         Dim editEnabled As New List(Of Boolean)
-        Dim list As New FrmList
-        Dim names As Func(Of String()) = Function() list.lbUsers.Items.Cast(Of Object).Select(Function(i) list.lbUsers.GetItemText(i)).ToArray
-        Ui.WhenShown(Of FrmList)(Sub(f)
-                                     seen.Add(names())
-                                     editEnabled.Add(f.btnEdit.Enabled)
-                                     Ui.WhenShown(Of FrmAdd)(Sub(a)
-                                                                 a.txtUserName.Text = "bob"
-                                                                 a.txtPassword.Text = "pw1"
-                                                                 a.txtConfirmPassword.Text = "pw1"
-                                                                 a.txtUserFullName.Text = "Bob Builder"
-                                                                 a.txtUserEmail.Text = "bob@example.com"
-                                                                 a.btnAdd.PerformClick()
-                                                             End Sub)
-                                     f.btnAdd.PerformClick()
-                                     seen.Add(names())
-                                     f.lbUsers.SelectedIndex = Array.IndexOf(names(), "ann Smith")
-                                     editEnabled.Add(f.btnEdit.Enabled)
-                                     Ui.WhenShown(Of FrmEdit)(Sub(e)
-                                                                  e.txtUserFullName.Text = "Ann Jones"
-                                                                  e.btnAccept.PerformClick()
-                                                              End Sub)
-                                     f.btnEdit.PerformClick()
-                                     seen.Add(names())
-                                     f.btnClose.PerformClick()
-                                 End Sub)
-        list.ShowDialog()
-        Assert.False(list.Visible)
+        Using list As New FrmList, boxes As New MessageBoxAnswers()
+            Dim names As Func(Of String()) = Function() list.lbUsers.Items.Cast(Of Object).Select(Function(i) list.lbUsers.GetItemText(i)).ToArray
+            Ui.WhenShown(Of FrmList)(Sub(f)
+                                         seen.Add(names())
+                                         editEnabled.Add(f.btnEdit.Enabled)
+                                         AddsBob()
+                                         f.btnAdd.PerformClick()
+                                         seen.Add(names())
+                                         f.lbUsers.SelectedIndex = Array.IndexOf(names(), "ann Smith")
+                                         editEnabled.Add(f.btnEdit.Enabled)
+                                         Ui.WhenShown(Of FrmEdit)(Sub(e)
+                                                                      e.txtUserFullName.Text = "A"
+                                                                      e.btnAccept.PerformClick()
+                                                                      e.txtUserFullName.Text = "Ann Jones"
+                                                                      e.btnAccept.PerformClick()
+                                                                  End Sub)
+                                         f.btnEdit.PerformClick()
+                                         seen.Add(names())
+                                         f.btnClose.PerformClick()
+                                     End Sub)
+            list.ShowDialog()
+            Assert.False(list.Visible)
+        End Using
+        CollectForms()
         Assert.Equal({"Administrator", "ann Smith"}, seen(0))
         Assert.Equal({"Administrator", "ann Smith", "Bob Builder"}, seen(1))
         Assert.Equal({"Administrator", "Ann Jones", "Bob Builder"}, seen(2))
         Assert.Equal({False, True}, editEnabled)
+    End Sub
+
+    <Fact>
+    Public Sub UsersListNewOpenAndTheMenusUsersDialog()
+        UserManager.GetCredentials("admin", "admin")
+        Using main As New FrmMain, boxes As New MessageBoxAnswers()
+            main.Show()
+            main.TabControl1.SelectedTab = main.tabUsers
+            Application.DoEvents()
+            Dim grid As DataGridView = main.tabUsers.Controls(0).Controls.OfType(Of DataGridView).Single
+            Dim fullNames As Func(Of String()) = Function() grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("FullName").Value)).ToArray
+            AddsBob()
+            main.UserList1.cmiNew.PerformClick()
+            Assert.Equal({"Administrator", "Bob Builder"}, fullNames())
+
+            grid.ClearSelection()
+            grid.Rows(1).Selected = True
+            Ui.WhenShown(Of FrmEdit)(Sub(e)
+                                         e.txtUserFullName.Text = "B"
+                                         e.btnAccept.PerformClick()
+                                         e.txtUserFullName.Text = "Bob Bauer"
+                                         e.btnAccept.PerformClick()
+                                     End Sub)
+            main.UserList1.cmiOpen.PerformClick()
+            Assert.Equal({"Administrator", "Bob Bauer"}, fullNames())
+
+            Dim listed As String() = Nothing
+            Ui.WhenShown(Of FrmList)(Sub(f)
+                                         listed = f.lbUsers.Items.Cast(Of Object).Select(Function(i) f.lbUsers.GetItemText(i)).ToArray
+                                         f.btnClose.PerformClick()
+                                     End Sub)
+            main.mnuUsers.PerformClick()
+            Assert.Equal({"Administrator", "Bob Bauer"}, listed)
+            main.Close()
+        End Using
+        CollectForms()
     End Sub
 
 End Class
