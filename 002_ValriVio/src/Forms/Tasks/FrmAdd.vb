@@ -84,7 +84,6 @@ Public Class FrmAdd
                 .PriorityID = CInt(cbPriority.SelectedValue)
                 .StateID = CInt(cbStatus.SelectedValue)
                 .UserID = CInt(cbAssignedTo.SelectedValue)
-                .UserID = MyCache.CurrentUser.UserID
                 .Progress = barProgress.Value
                 .IsDeleted = False
                 .DueDate = dtDueDate.Value
@@ -97,6 +96,7 @@ Public Class FrmAdd
                 .Datestamp = Now
 
             End With
+            Managers.TaskManager.Insert(m_ActiveTask)
             Return True
         Else
             MessageBox.Show(m_ResourceManager.GetString("Please_enter_a_Summary"))

@@ -195,14 +195,15 @@ Partial Public Class FrmEdit
                 .DateModified = Date.Now()
 
                 ' barProgress tops out at 100, so this runs only at full progress. Only the
-                ' children are forced to StateCompleted; this task keeps the status chosen in
-                ' cbStatus.
+                ' children are forced to StateCompleted and stored; this task keeps the status
+                ' chosen in cbStatus.
                 If .Progress >= 100 Then
                     .DateCompleted = Now
                     Dim t As Business.Task
                     For Each t In .Children
                         t.DateCompleted = Now
                         t.StateID = My.Settings.StateCompleted
+                        Managers.TaskManager.Update(t)
                     Next t
                 End If
             End With

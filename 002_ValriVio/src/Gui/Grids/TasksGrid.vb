@@ -103,10 +103,6 @@ Public Class TasksGrid
         ChangeCurrentCell()
     End Sub
 
-    Private Sub TasksGrid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
-        ShowTaskFormFromDataGrid()
-    End Sub
-
     Private Sub TasksGrid1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
             ShowTaskFormFromDataGrid()
