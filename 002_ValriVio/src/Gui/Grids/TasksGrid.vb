@@ -114,7 +114,7 @@ Public Class TasksGrid
             Me.Refresh()
             If MsgResult = DialogResult.Yes Then
                 Dim myTaskID As Integer = GetSelectedTaskID()
-                Dim myTask As Business.Task = ValriVio.Common.Cache.AllTasks.Find(Function(o As Business.Task) o.TaskID = myTaskID)
+                Dim myTask As Business.Task = Managers.TaskManager.GetByPrimaryKey(myTaskID)
                 If Not myTask Is Nothing Then myTask.IsDeleted = True
                 Managers.TaskManager.Update(myTask)
                 Reload()
