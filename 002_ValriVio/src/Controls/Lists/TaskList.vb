@@ -227,6 +227,8 @@ Public Class TaskList
             End If
             If Not m_Project Is Nothing Then
                 pTask.ProjectID = m_Project.ProjectID
+            Else
+                pTask.ProjectID = My.Settings.ProjectID
             End If
             If Not m_State Is Nothing Then
                 pTask.StateID = m_State.StateID
@@ -235,7 +237,7 @@ Public Class TaskList
             Dim f As New Forms.Tasks.FrmAdd
             f.Databind(New TaskEventArgs(pTask))
 
-            f.ShowDialog()
+            If f.ShowDialog() = DialogResult.OK Then Databind()
         Catch ex As Exception
         End Try
     End Sub
