@@ -59,7 +59,7 @@ Partial Public Class FrmEdit
                 Me.lblTaskNumber.DataBindings.Clear()
                 Me.lblTaskNumber.DataBindings.Add("Text", m_ActiveTask, Columns.Task.Number)
                 Me.lblChangedBy.DataBindings.Clear()
-                Me.lblChangedBy.DataBindings.Add("Text", MyCache.CurrentUser, Columns.User.Name)
+                Me.lblChangedBy.DataBindings.Add("Text", Cache.User, Columns.User.Name)
                 Me.txtSummary.DataBindings.Clear()
                 Me.txtSummary.DataBindings.Add("Text", Me.m_ActiveTask, Columns.Task.Summary)
                 Me.txtDescription.DataBindings.Clear()
@@ -195,14 +195,15 @@ Partial Public Class FrmEdit
                 .DateModified = Date.Now()
 
                 ' barProgress tops out at 100, so this runs only at full progress. Only the
-                ' children are forced to StateCompleted; this task keeps the status chosen in
-                ' cbStatus.
+                ' children are forced to StateCompleted and stored; this task keeps the status
+                ' chosen in cbStatus.
                 If .Progress >= 100 Then
                     .DateCompleted = Now
                     Dim t As Business.Task
                     For Each t In .Children
                         t.DateCompleted = Now
                         t.StateID = My.Settings.StateCompleted
+                        Managers.TaskManager.Update(t)
                     Next t
                 End If
             End With

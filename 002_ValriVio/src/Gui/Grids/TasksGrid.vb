@@ -110,10 +110,6 @@ Public Class TasksGrid
         ChangeCurrentCell()
     End Sub
 
-    Private Sub TasksGrid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
-        ShowTaskFormFromDataGrid()
-    End Sub
-
     Private Sub TasksGrid1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
             ShowTaskFormFromDataGrid()
@@ -125,7 +121,7 @@ Public Class TasksGrid
             Me.Refresh()
             If MsgResult = DialogResult.Yes Then
                 Dim myTaskID As Integer = GetSelectedTaskID()
-                Dim myTask As Business.Task = ValriVio.Common.Cache.AllTasks.Find(Function(o As Business.Task) o.TaskID = myTaskID)
+                Dim myTask As Business.Task = Managers.TaskManager.GetByPrimaryKey(myTaskID)
                 If Not myTask Is Nothing Then myTask.IsDeleted = True
                 Managers.TaskManager.Update(myTask)
                 Reload()
@@ -223,7 +219,7 @@ Public Class TasksGrid
         Dim selectedProject As Integer = CType(m_TaskTable.Rows(0)(ValriVio.Columns.Task.ProjectID), Integer)
 
         Dim newTask As New Business.Task(-1, -1, String.Empty, Now.AddDays(30), Now, Now, description, _
-            Now.AddDays(31), 30, 400, False, "New Task1", Guid.NewGuid.ToString, -1, 1, 0, selectedProject, 1, Now.AddDays(1), 1, String.Empty, MyCache.CurrentUser.UserID)
+            Now.AddDays(31), 30, 400, False, "New Task1", Guid.NewGuid.ToString, -1, 1, 0, selectedProject, 1, Now.AddDays(1), 1, String.Empty, ValriVio.Common.Cache.User.UserID)
         Dim myTaskForm As New ValriVio.Forms.Tasks.FrmAdd
         myTaskForm.Databind(New EventArgs.TaskEventArgs(newTask))
         Dim result As DialogResult = myTaskForm.ShowDialog()
