@@ -31,6 +31,6 @@ INSERT INTO [Teams] ([Description], [Name]) VALUES ('', 'My Team');
 INSERT INTO [States] ([Name]) VALUES ('Open'), ('Closed'), ('Deferred'), ('In Progress'), ('Completed');
 INSERT INTO [Priorities] ([Name]) VALUES ('Major'), ('Medium'), ('Minor');
 INSERT INTO [Users] ([DateStamp], [Email], [FullName], [IsAdministrator], [IsLocked], [Name], [Password])
-  VALUES ('2024-01-01 00:00:00', 'admin@localhost', 'Administrator', 'True', 'False', 'admin', 'admin');
+  VALUES ('2024-01-01 00:00:00', 'admin@example.com', 'Administrator', 'True', 'False', 'admin', 'admin');
 INSERT INTO [Projects] ([DateCreated], [Datestamp], [Description], [DisplayID], [FileUrl], [IsArchived], [IsDeleted],
   [LastModified], [Name], [TeamID]) VALUES ('2024-01-01 00:00:00', '2024-01-01 00:00:00', '', 1, '', 'False', 'False', '2024-01-01 00:00:00', 'My Project', 1);

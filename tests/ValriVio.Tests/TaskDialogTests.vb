@@ -15,6 +15,8 @@ Public Class TaskDialogTests
 
     Public Sub New()
         Database.Ready()
+        ' Signed in as the start does it: Server's user request takes the first user.
+        DataHandler.GetUser()
         m_Bob = UserManager.Insert(New Models.User With {.Name = "bob", .FullName = "Bob", .Email = "", .Password = "secret"})
         m_Main = New FrmMain
         m_Main.Show()

@@ -59,7 +59,7 @@ Partial Public Class FrmEdit
                 Me.lblTaskNumber.DataBindings.Clear()
                 Me.lblTaskNumber.DataBindings.Add("Text", m_ActiveTask, Columns.Task.Number)
                 Me.lblChangedBy.DataBindings.Clear()
-                Me.lblChangedBy.DataBindings.Add("Text", Cache.User, Columns.User.Name)
+                Me.lblChangedBy.DataBindings.Add("Text", MyCache.CurrentUser, Columns.User.Name)
                 Me.txtSummary.DataBindings.Clear()
                 Me.txtSummary.DataBindings.Add("Text", Me.m_ActiveTask, Columns.Task.Summary)
                 Me.txtDescription.DataBindings.Clear()

@@ -219,7 +219,7 @@ Public Class TasksGrid
         Dim selectedProject As Integer = CType(m_TaskTable.Rows(0)(ValriVio.Columns.Task.ProjectID), Integer)
 
         Dim newTask As New Business.Task(-1, -1, String.Empty, Now.AddDays(30), Now, Now, description, _
-            Now.AddDays(31), 30, 400, False, "New Task1", Guid.NewGuid.ToString, -1, 1, 0, selectedProject, 1, Now.AddDays(1), 1, String.Empty, ValriVio.Common.Cache.User.UserID)
+            Now.AddDays(31), 30, 400, False, "New Task1", Guid.NewGuid.ToString, -1, 1, 0, selectedProject, 1, Now.AddDays(1), 1, String.Empty, MyCache.CurrentUser.UserID)
         Dim myTaskForm As New ValriVio.Forms.Tasks.FrmAdd
         myTaskForm.Databind(New EventArgs.TaskEventArgs(newTask))
         Dim result As DialogResult = myTaskForm.ShowDialog()
