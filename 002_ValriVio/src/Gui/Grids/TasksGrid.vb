@@ -110,10 +110,6 @@ Public Class TasksGrid
         ChangeCurrentCell()
     End Sub
 
-    Private Sub TasksGrid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
-        ShowTaskFormFromDataGrid()
-    End Sub
-
     Private Sub TasksGrid1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
             ShowTaskFormFromDataGrid()
@@ -125,7 +121,7 @@ Public Class TasksGrid
             Me.Refresh()
             If MsgResult = DialogResult.Yes Then
                 Dim myTaskID As Integer = GetSelectedTaskID()
-                Dim myTask As Business.Task = ValriVio.Common.Cache.AllTasks.Find(Function(o As Business.Task) o.TaskID = myTaskID)
+                Dim myTask As Business.Task = Managers.TaskManager.GetByPrimaryKey(myTaskID)
                 If Not myTask Is Nothing Then myTask.IsDeleted = True
                 Managers.TaskManager.Update(myTask)
                 Reload()
