@@ -12,6 +12,7 @@ Public NotInheritable Class Factory
   Inherits DbProviderFactory
 
   Public Shared ReadOnly Instance As New Factory
+  Private Shared ReadOnly m_Ready As New HashSet(Of String)
 
   Public Overrides Function CreateConnection() As DbConnection
     Return New SqliteConnection
@@ -27,6 +28,8 @@ Public NotInheritable Class Factory
 
   ''' <summary>Gives an open connection to a new (empty) database file the schema's tables and rows.</summary>
   Friend Shared Sub Create(ByVal connection As SqliteConnection)
+    ' Each database (data directory and connection string) is looked at once, not on every command.
+    If Not m_Ready.Add(CStr(AppDomain.CurrentDomain.GetData("DataDirectory")) & "|" & connection.ConnectionString) Then Return
     Using cmd As SqliteCommand = connection.CreateCommand()
       cmd.CommandText = "SELECT count(*) FROM sqlite_master"
       If CLng(cmd.ExecuteScalar()) > 0 Then Return
