@@ -98,6 +98,7 @@ Public Class ProjectDialogTests
         Assert.Equal({"(All)", "My Project", "Alpha", "Beta"}, names)
         Assert.Equal({3}, ticked)
         Assert.Equal({"Alpha", "Beta"}, archived())
+        Assert.Equal({"Alpha", "Beta"}, m_Grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) CBool(r.Cells("IsArchived").Value)).Select(Function(r) CStr(r.Cells("Name").Value)).ToArray)
 
         ' Nothing selected: the settings' project is ticked; unticking it disables OK.
         Dim okAfterUntick As Boolean = True
