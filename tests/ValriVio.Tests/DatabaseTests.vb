@@ -141,10 +141,41 @@ Public Class DatabaseTests
         Assert.True(user.IsAdministrator)
         Assert.Equal("admin", MyCache.CurrentUser.Name)
 
-        ' No row matches, so the handler answers nothing and GetCredentials fails on the missing table.
+        ' No row matches, so the handler answers nothing and no user comes back.
         MyCache.StoreUser(Nothing)
-        Assert.Throws(Of NullReferenceException)(Function() UserManager.GetCredentials("admin", "wrong"))
+        Assert.Null(UserManager.GetCredentials("admin", "wrong"))
         Assert.Null(MyCache.CurrentUser)
+        Assert.EndsWith("Name=admin::Password=********::", UserManager.GetByPrimaryKey(1).ToString)
+    End Sub
+
+    <Fact>
+    Public Sub CredentialRequestsRunTheirStatement()
+        Dim id As Long = DataHandler.AddCredentials("INSERT INTO [Users] ([Name], [Password]) VALUES ('carl', 'pw1')")
+        Assert.Equal("carl", UserManager.GetByPrimaryKey(CInt(id)).Name)
+        DataHandler.EditCredentials("UPDATE [Users] SET [Password]='pw2' WHERE [UserID]=" & id)
+        Assert.Equal("pw2", UserManager.GetByPrimaryKey(CInt(id)).Password)
+    End Sub
+
+    <Fact>
+    Public Sub AnUnknownKeyFindsNothing()
+        For Each find As Func(Of Object) In New Func(Of Object)() {Function() CategoryManager.GetByPrimaryKey(99), Function() CostTypeManager.GetByPrimaryKey(99),
+                Function() DisplayManager.GetByPrimaryKey(99), Function() ExpenseManager.GetByPrimaryKey(99), Function() PersonManager.GetByPrimaryKey(99),
+                Function() PersonTaskManager.GetByPrimaryKey(99), Function() PersonTeamManager.GetByPrimaryKey(99), Function() PriorityManager.GetByPrimaryKey(99),
+                Function() ProjectManager.GetByPrimaryKey(99), Function() StateManager.GetByPrimaryKey(99), Function() TaskFileManager.GetByPrimaryKey(99),
+                Function() TaskManager.GetByPrimaryKey(99), Function() TeamManager.GetByPrimaryKey(99), Function() UserManager.GetByPrimaryKey(99)}
+            Assert.Null(find())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DeleteReportsThatTheDatabaseIsUnavailable()
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "missing") & Path.DirectorySeparatorChar)
+        For Each delete As Action In New Action() {Sub() CategoryManager.Delete(1), Sub() CostTypeManager.Delete(1), Sub() DisplayManager.Delete(1),
+                Sub() ExpenseManager.Delete(1), Sub() PersonManager.Delete(1), Sub() PersonTaskManager.Delete(1), Sub() PersonTeamManager.Delete(1),
+                Sub() PriorityManager.Delete(1), Sub() ProjectManager.Delete(1), Sub() StateManager.Delete(1), Sub() TaskFileManager.Delete(1),
+                Sub() TaskManager.Delete(1), Sub() TeamManager.Delete(1), Sub() UserManager.Delete(1)}
+            Assert.ThrowsAny(Of Exception)(delete)
+        Next
     End Sub
 
 End Class

@@ -108,8 +108,8 @@ Namespace Business
 
 
         ''' <summary>
-        ''' All eight fields appear in constructor order. A Nothing in any string field gives an
-        ''' empty string instead.
+        ''' All eight fields appear in constructor order, the password masked. A Nothing in any
+        ''' string field gives an empty string instead.
         ''' </summary>
         Public Overrides Function ToString() As String
             Try
@@ -121,7 +121,7 @@ Namespace Business
                 sb.Append("IsAdministrator=" & IsAdministrator.ToString & "::")
                 sb.Append("IsLocked=" & IsLocked.ToString & "::")
                 sb.Append("Name=" & Name.ToString & "::")
-                sb.Append("Password=" & Password.ToString & "::")
+                sb.Append("Password=********::")
                 Return sb.ToString()
             Catch ex As Exception
                 Return ""

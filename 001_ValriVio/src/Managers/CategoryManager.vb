@@ -24,8 +24,7 @@ Namespace Managers
 #Region "PrimaryKeySelect Methods"
 
 		''' <summary>
-		''' Reads the first row of the result. If no category has this ID, dt.Rows(0) throws instead
-		''' of returning Nothing, so callers should pass an existing ID.
+		''' Reads the first row of the result. If no category has this ID, it returns Nothing.
 		''' </summary>
 		<DataObjectMethod(DataObjectMethodType.Select, False)> _
 		Public Shared Function GetByPrimaryKey(ByVal CategoryID As Integer) As Business.Category
@@ -40,6 +39,7 @@ Namespace Managers
 
 			Dim dr As DataRow = Nothing
 			Dim retVal As Business.Category
+            If dt.Rows.Count = 0 Then Return Nothing
             dr = dt.Rows(0)
             retVal = New Business.Category
             ' Null columns go through the Utility helpers, so the Category never holds DBNull.
@@ -194,6 +194,7 @@ Namespace Managers
 				sb.Append(" [CategoryID]=" & CategoryID.ToString)
 				DataHandler.Update(sb.ToString)
 			Catch ex As Exception
+				Throw
 			End Try
 		End Sub
 

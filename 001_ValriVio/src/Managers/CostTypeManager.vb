@@ -28,6 +28,7 @@ Namespace Managers
             sb.Append(" [CostTypeID]=" + CostTypeID.ToString)
             Dim dt As DataTable = DataHandler.GetDataTable(sb.ToString)
             Dim row As DataRow = Nothing
+            If dt.Rows.Count = 0 Then Return Nothing
             row = dt.Rows(0)
             Dim biz As New CostType
             biz.CostTypeID = Utility.NullToZero(row("CostTypeID"))
@@ -148,6 +149,7 @@ Namespace Managers
                 sb.Append(" [CostTypeID]=" + CostTypeID.ToString)
                 DataHandler.Update(sb.ToString)
             Catch ex As Exception
+                Throw
             End Try
         End Sub
 

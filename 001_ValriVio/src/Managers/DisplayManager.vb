@@ -28,6 +28,7 @@ Namespace Managers
             sb.Append(" [DisplayID]=" + DisplayID.ToString)
             Dim dt As DataTable = DataHandler.GetDataTable(sb.ToString)
             Dim row As DataRow = Nothing
+            If dt.Rows.Count = 0 Then Return Nothing
             row = dt.Rows(0)
             Dim biz As New Display
             biz.DisplayID = Utility.NullToZero(row("DisplayID"))
@@ -156,6 +157,7 @@ Namespace Managers
                 sb.Append(" [DisplayID]=" + DisplayID.ToString)
                 DataHandler.Update(sb.ToString)
             Catch ex As Exception
+                Throw
             End Try
         End Sub
 

@@ -26,6 +26,7 @@ Public Shared Function GetByPrimaryKey(ByVal ExpenseID As [Int32]) As ValriVio.B
 
 	Dim table As DataTable = DataHandler.GetDataTable(sql.ToString())
 	Dim row As DataRow = Nothing
+	If table.Rows.Count = 0 Then Return Nothing
 	row = table.Rows(0)
 
 	Dim biz As New ValriVio.Business.Expense()
@@ -187,6 +188,7 @@ Public Shared Sub Delete(ByVal ExpenseID As Integer)
 		sql.Append(" [ExpenseID]=" + ExpenseID.ToString())
 		DataHandler.Update(sql.ToString())
 	Catch ex As Exception
+		Throw
 	End Try
 End Sub
 
@@ -212,9 +214,9 @@ Public Shared Function CountByDate(ByVal StartDate As DateTime, ByVal EndDate As
 	Dim sql As StringBuilder = New StringBuilder
 	sql.Append("SELECT * FROM [Expenses]")
 	sql.Append(" WHERE [DateStamp]>=#")
-	sql.Append(StartDate.ToString() + "#")
+	sql.Append(StartDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "#")
 	sql.Append(" AND [DateStamp]<=#")
-	sql.Append(EndDate.ToString() + "#")
+	sql.Append(EndDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "#")
 
 	Dim table As DataTable = DataHandler.GetDataTable(sql.ToString())
 	Return table.Rows.Count

@@ -26,6 +26,7 @@ Public Shared Function GetByPrimaryKey(ByVal PersonID As [Int32]) As ValriVio.Bu
 
 	Dim table As DataTable = DataHandler.GetDataTable(sql.ToString())
 	Dim row As DataRow = Nothing
+	If table.Rows.Count = 0 Then Return Nothing
 	row = table.Rows(0)
 
 	Dim biz As New ValriVio.Business.Person()
@@ -147,6 +148,7 @@ Public Shared Sub Delete(ByVal PersonID As Integer)
 		sql.Append(" [PersonID]=" + PersonID.ToString())
 		DataHandler.Update(sql.ToString())
 	Catch ex As Exception
+		Throw
 	End Try
 End Sub
 

@@ -34,6 +34,7 @@ Namespace Managers
             Dim dt As DataTable = DataHandler.GetDataTable(strSQL.ToString())
             ' Create the datarow.
             Dim dr As DataRow = Nothing
+            If dt.Rows.Count = 0 Then Return Nothing
             dr = dt.Rows(0)
             ' Create the business object.
             Dim objPersonTask As New Business.PersonTask()
@@ -186,6 +187,7 @@ Namespace Managers
                 strSQL.Append(" [PersonTaskID]=" + PersonTaskID.ToString())
                 DataHandler.Update(strSQL.ToString())
             Catch ex As Exception
+                Throw
             End Try
         End Sub
         ''' <summary>

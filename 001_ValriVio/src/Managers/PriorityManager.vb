@@ -22,6 +22,7 @@ Public NotInheritable Class PriorityManager
         Dim dt As DataTable
         dt = DataHandler.GetDataTable(sql.ToString)
         Dim dr As DataRow = Nothing
+        If dt.Rows.Count = 0 Then Return Nothing
         dr = dt.Rows(0)
         Dim item As New Business.Priority
         item.PriorityID = Utility.NullToZero(dr("PriorityID"))
@@ -121,6 +122,7 @@ Public NotInheritable Class PriorityManager
             Dim dt As DataTable
             DataHandler.Update(sql.ToString)
         Catch ex As System.Exception
+            Throw
         End Try
     End Sub
 

@@ -22,6 +22,7 @@ Public NotInheritable Class ProjectManager
 		Dim dt As DataTable = DataHandler.GetDataTable(strSQL.ToString())
 		
 		Dim dr as DataRow = Nothing
+		If dt.Rows.Count = 0 Then Return Nothing
 		dr = dt.Rows(0)
 		
 		Dim newObject As Project = new Project
@@ -214,6 +215,7 @@ Public NotInheritable Class ProjectManager
 			strSQL.Append(" [ProjectID]=" + ProjectID.ToString )
 			DataHandler.Update(strSQL.ToString())
 		Catch ex As Exception
+			Throw
 		End Try
 	End Sub
 #End Region
@@ -284,9 +286,9 @@ Public NotInheritable Class ProjectManager
 		Dim strSQL As New StringBuilder()
 		strSQL.Append("SELECT * FROM [Projects]")
 		strSQL.Append(" WHERE [DateStamp]>=#")
-		strSQL.Append( StartDate.ToString + "#")
+		strSQL.Append( StartDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "#")
 		strSQL.Append(" AND [DateStamp]<=#")
-		strSQL.Append( EndDate.ToString + "#")
+		strSQL.Append( EndDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "#")
 		Dim dt As DataTable = DataHandler.GetDataTable(strSQL.ToString())
 		Return dt.Rows.Count
 	End Function   

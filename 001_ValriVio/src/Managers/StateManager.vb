@@ -34,6 +34,7 @@ Public NotInheritable Class StateManager
 
         Dim row As DataRow = Nothing
 
+        If it.Rows.Count = 0 Then Return Nothing
         row = it.Rows(0)
 
         Dim biz As ValriVio.Business.State = New ValriVio.Business.State
@@ -206,6 +207,7 @@ Public NotInheritable Class StateManager
             DataHandler.Update(SQL.ToString)
 
         Catch ex As Exception
+            Throw
 
         End Try
 

@@ -34,6 +34,7 @@ Public NotInheritable Class TaskFileManager
 
         Dim row As DataRow = Nothing
 
+        If it.Rows.Count = 0 Then Return Nothing
         row = it.Rows(0)
 
         Dim biz As ValriVio.Business.TaskFile = New ValriVio.Business.TaskFile
@@ -221,6 +222,7 @@ Public NotInheritable Class TaskFileManager
             DataHandler.Update(SQL.ToString)
 
         Catch ex As Exception
+            Throw
 
         End Try
 

@@ -20,6 +20,7 @@ Namespace Managers
 			dt = DataHandler.GetDataTable(sb.ToString())
 			Dim r As DataRow = Nothing
 			
+			If dt.Rows.Count = 0 Then Return Nothing
 			r = dt.Rows(0)
 			Dim biz As New Business.Task()
 			biz.TaskID = cint(NullToZero(r("TaskID")))
@@ -297,6 +298,7 @@ Namespace Managers
 				Dim dt As DataTable
 				DataHandler.Update(sb.ToString())
 			Catch ex as Exception
+				Throw
 			End Try
 		End Sub
 		
@@ -403,8 +405,8 @@ Namespace Managers
 		Public Shared Function CountByDate(StartDate As DateTime, EndDate As DateTime) As Int32
 			Dim sb As New Text.StringBuilder()
 			sb.Append("SELECT * FROM [Tasks]")
-            sb.Append(" WHERE [DateStamp]>=#"& StartDate.ToString() &"#")
-            sb.Append(" AND [DateStamp]<=#"& EndDate.ToString() &"#")
+            sb.Append(" WHERE [DateStamp]>=#"& StartDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) &"#")
+            sb.Append(" AND [DateStamp]<=#"& EndDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) &"#")
 			Dim dt As DataTable
 			dt = DataHandler.GetDataTable(sb.ToString())
 			Return dt.Rows.Count

@@ -30,6 +30,7 @@ Namespace Managers
       dt = DataHandler.GetDataTable(strSQL.ToString)
 
       Dim dr As DataRow = Nothing
+      If dt.Rows.Count = 0 Then Return Nothing
       dr = dt.Rows(0)
 
       Dim ret As New Team
@@ -229,7 +230,7 @@ Namespace Managers
         strSQL.Append(" [TeamID]=" & TeamID.ToString)
         DataHandler.Update(strSQL.ToString)
       Catch ex As Exception
-        '//swallow
+        Throw
       End Try
     End Sub
 

@@ -31,6 +31,7 @@ Namespace Managers
 
             Dim dtb As DataTable = DataHandler.GetDataTable(sbSQL.ToString)
             Dim row As DataRow = Nothing
+            If dtb.Rows.Count = 0 Then Return Nothing
             row = dtb.Rows(0)
 
             Dim biz As New Business.User
@@ -255,6 +256,7 @@ Namespace Managers
                 DataHandler.Update(sbSQL.ToString)
 
             Catch ex As Exception
+                Throw
 
             End Try
 
@@ -355,9 +357,9 @@ Namespace Managers
             Dim sbSQL As New StringBuilder
             sbSQL.Append("SELECT * FROM [Users]")
             sbSQL.Append(" WHERE [DateStamp]>=#")
-            sbSQL.Append(StartDate.ToString & "#")
+            sbSQL.Append(StartDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#")
             sbSQL.Append(" AND [DateStamp]<=#")
-            sbSQL.Append(EndDate.ToString & "#")
+            sbSQL.Append(EndDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#")
 
             Dim dtb As DataTable = DataHandler.GetDataTable(sbSQL.ToString)
             Return dtb.Rows.Count
@@ -376,6 +378,7 @@ Namespace Managers
 
             Dim dtb As DataTable = DataHandler.GetCredentials(sbSQL.ToString)
             Dim row As DataRow = Nothing
+            If dtb Is Nothing OrElse dtb.Rows.Count = 0 Then Return Nothing
             row = dtb.Rows(0)
 
             Dim biz As New Business.User

@@ -71,7 +71,7 @@ Friend NotInheritable Class Server
             Pattern = "(\[Password\])='(.+?)'"
             Critea = Regex.Match(SqlString, Pattern).Groups(2).ToString
 
-            e.Data = Host.Insert(Critea, True)
+            e.Data = Host.Insert(SqlString, True)
         Catch ex As Exception
             e.Cancel = True
         End Try
@@ -162,8 +162,9 @@ Friend NotInheritable Class Server
             Pattern = "(\[Password\])='(.+?)'"
             Selection = Regex.Match(SqlString, Pattern).Groups(2).ToString
 
-            e.Data = Host.Update(Selection)
+            e.Data = Host.Update(SqlString)
         Catch ex As Exception
+            e.Cancel = True
         End Try
     End Sub
 
