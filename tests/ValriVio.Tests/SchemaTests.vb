@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Runtime.Serialization.Formatters.Binary
+Imports System.Xml.Serialization
 Imports ValriVio.Common
 Imports ValriVio.Schema
 
@@ -19,6 +20,9 @@ Public Class SchemaTests
         row.Summary = "Write the report"
         ds.TaskTable.AddTaskRow(row)
         Assert.Equal("Write the report", ds.TaskTable.Item(0).Summary)
+        Assert.Same(row, ds.TaskTable.FindByPrimaryKey(3))
+        Assert.Null(ds.ProjectTable.FindByPrimaryKey(3))
+        Assert.Null(ds.StateTable.FindByPrimaryKey(3))
     End Sub
 
     <Fact>
@@ -45,6 +49,14 @@ Public Class SchemaTests
         Assert.Equal(7, back.UserID)
         Assert.Equal("Ann Smith", back.FullName)
         Assert.Equal(1, copy.TeamTable.Count)
+
+        ' The same through XML, as a web service carries it.
+        Dim xml As New XmlSerializer(GetType(dbTeamDataset))
+        Dim text As New StringWriter
+        xml.Serialize(text, ds)
+        Dim fromXml As dbTeamDataset = CType(xml.Deserialize(New StringReader(text.ToString)), dbTeamDataset)
+        Assert.Equal("Ann Smith", fromXml.UserTable.Item(0).FullName)
+        Assert.Equal(1, fromXml.TeamTable.Count)
     End Sub
 
     Private Shared Sub AnswerWithCategories(ByRef e As DataRequestEventArgs)

@@ -111,6 +111,7 @@ Public Class CategoryTable
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
         m_NameColumn.DefaultValue = CType(String.Empty, String)
+        Me.PrimaryKey = New DataColumn() {m_CategoryIDColumn}
     End Sub
 
     Public Function NewCategoryRow() As CategoryRow

@@ -111,6 +111,7 @@ Public Class CostTypeTable
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
         m_NameColumn.DefaultValue = CType(String.Empty, String)
+        Me.PrimaryKey = New DataColumn() {m_CostTypeIDColumn}
     End Sub
 
     Public Function NewCostTypeRow() As CostTypeRow

@@ -124,6 +124,7 @@ Public Class DisplayTable
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
         m_NameColumn.DefaultValue = CType(String.Empty, String)
+        Me.PrimaryKey = New DataColumn() {m_DisplayIDColumn}
     End Sub
 
     Public Function NewDisplayRow() As DisplayRow

@@ -176,6 +176,7 @@ Public Class ExpenseTable
         m_TaskIDColumn.AllowDBNull = True
         m_TaskIDColumn.Caption = "Task"
         m_TaskIDColumn.DefaultValue = CType(0, Integer)
+        Me.PrimaryKey = New DataColumn() {m_ExpenseIDColumn}
     End Sub
 
     Public Function NewExpenseRow() As ExpenseRow

@@ -111,6 +111,7 @@ Public Class PersonTable
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
         m_NameColumn.DefaultValue = CType(String.Empty, String)
+        Me.PrimaryKey = New DataColumn() {m_PersonIDColumn}
     End Sub
 
     Public Function NewPersonRow() As PersonRow

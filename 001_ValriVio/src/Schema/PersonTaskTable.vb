@@ -137,6 +137,7 @@ Public Class PersonTaskTable
         m_TaskIDColumn.AllowDBNull = True
         m_TaskIDColumn.Caption = "Task"
         m_TaskIDColumn.DefaultValue = CType(0, Integer)
+        Me.PrimaryKey = New DataColumn() {m_PersonTaskIDColumn}
     End Sub
 
     Public Function NewPersonTaskRow() As PersonTaskRow

@@ -137,6 +137,7 @@ Public Class PersonTeamTable
         m_TeamIDColumn.AllowDBNull = True
         m_TeamIDColumn.Caption = "Team"
         m_TeamIDColumn.DefaultValue = CType(0, Integer)
+        Me.PrimaryKey = New DataColumn() {m_PersonTeamIDColumn}
     End Sub
 
     Public Function NewPersonTeamRow() As PersonTeamRow

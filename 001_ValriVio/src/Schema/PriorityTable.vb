@@ -120,6 +120,7 @@ Public Class PriorityTable
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
         m_NameColumn.DefaultValue = CType(String.Empty, String)
+        Me.PrimaryKey = New DataColumn() {m_PriorityIDColumn}
     End Sub
 
     Public Function NewPriorityRow() As PriorityRow

@@ -187,8 +187,8 @@ Public Class ProjectTable
 	Private Sub InitClass()
         m_ProjectIDColumn = New DataColumn("ProjectID", GetType(System.Int32), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_ProjectIDColumn)
-        ' Every column accepts DBNull, including ProjectID, even though new rows start from the
-        ' defaults set here.
+        ' Every column but ProjectID, the primary key set at the end, accepts DBNull, even though
+        ' new rows start from the defaults set here.
         m_ProjectIDColumn.AllowDBNull = True
         m_ProjectIDColumn.Caption = "Project"
         m_ProjectIDColumn.DefaultValue = CType(0, Integer)
@@ -247,6 +247,7 @@ Public Class ProjectTable
         m_TeamIDColumn.AllowDBNull = True
         m_TeamIDColumn.Caption = "Team"
         m_TeamIDColumn.DefaultValue = CType(0, Integer)
+        Me.PrimaryKey = New DataColumn() {m_ProjectIDColumn}
     End Sub
 
     Public Function NewProjectRow() As ProjectRow

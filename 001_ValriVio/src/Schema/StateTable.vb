@@ -114,6 +114,7 @@ Public Class StateTable
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
         m_NameColumn.DefaultValue = CType(String.Empty, String)
+        Me.PrimaryKey = New DataColumn() {m_StateIDColumn}
     End Sub
 
     Public Function NewStateRow() As StateRow

@@ -129,8 +129,8 @@ Public Class TaskFileTable
     Private Sub InitClass()
         m_TaskFileIDColumn = New DataColumn("TaskFileID", GetType(System.Int32), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_TaskFileIDColumn)
-        ' All four columns accept DBNull, including TaskFileID and TaskID, so a row can exist
-        ' without an ID.
+        ' All columns but TaskFileID, the primary key set at the end, accept DBNull, so a row can
+        ' exist without a TaskID.
         m_TaskFileIDColumn.AllowDBNull = True
         m_TaskFileIDColumn.Caption = "Task File"
         m_TaskFileIDColumn.DefaultValue = CType(0, Integer)
@@ -149,6 +149,7 @@ Public Class TaskFileTable
         m_TaskIDColumn.AllowDBNull = True
         m_TaskIDColumn.Caption = "Task"
         m_TaskIDColumn.DefaultValue = CType(0, Integer)
+        Me.PrimaryKey = New DataColumn() {m_TaskFileIDColumn}
     End Sub
 
     Public Function NewTaskFileRow() As TaskFileRow

@@ -224,9 +224,8 @@ Namespace Schema
         End Sub
 
         ''' <summary>
-        ''' Rows.Find needs a primary key on the table, and InitClass sets none. One must be set
-        ''' first or Find throws MissingPrimaryKeyException. Returns Nothing when no row has that
-        ''' TaskID.
+        ''' Rows.Find uses the primary key InitClass sets on TaskID. Returns Nothing when no row has
+        ''' that TaskID.
         ''' </summary>
         Public Function FindByPrimaryKey(ByVal TaskID As Integer) As TaskRow
             Return CType(Me.Rows.Find(New Object() {TaskID}), TaskRow)
@@ -292,7 +291,8 @@ Namespace Schema
         Private Sub InitClass()
             Me.m_TaskIDColumn = New DataColumn("TaskID", GetType(Integer), Nothing, MappingType.Element)
             Me.Columns.Add(Me.m_TaskIDColumn)
-            ' Every column allows DBNull, so a row can hold DBNull even where a default exists.
+            ' Every column but TaskID, the primary key set at the end, allows DBNull, so a row can
+            ' hold DBNull even where a default exists.
             ' Defaults only fill columns left unset on a new row.
             Me.m_TaskIDColumn.AllowDBNull = True
             Me.m_TaskIDColumn.Caption = "Task"
@@ -408,6 +408,7 @@ Namespace Schema
             Me.m_UserIDColumn.AllowDBNull = True
             Me.m_UserIDColumn.Caption = "User"
             Me.m_UserIDColumn.DefaultValue = 0
+            Me.PrimaryKey = New DataColumn() {Me.m_TaskIDColumn}
         End Sub
 
         ''' <summary>

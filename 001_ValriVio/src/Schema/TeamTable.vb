@@ -77,8 +77,7 @@ Namespace Schema
         End Sub
 
         ''' <summary>
-        ''' Needs a primary key on the table, which InitClass does not set; without one Find throws
-        ''' MissingPrimaryKeyException. Returns Nothing for an unknown TeamID.
+        ''' Uses the primary key InitClass sets on TeamID. Returns Nothing for an unknown TeamID.
         ''' </summary>
         Public Function FindByPrimaryKey(ByVal TeamID As Integer) As TeamRow
             Return CType(Me.Rows.Find(New Object() {TeamID}), TeamRow)
@@ -130,6 +129,7 @@ Namespace Schema
             Me.m_NameColumn.AllowDBNull = True
             Me.m_NameColumn.Caption = "Name"
             Me.m_NameColumn.DefaultValue = String.Empty
+            Me.PrimaryKey = New DataColumn() {Me.m_TeamIDColumn}
         End Sub
 
         Public Function NewTeamRow() As TeamRow

@@ -112,8 +112,7 @@ Namespace Schema
         End Sub
 
         ''' <summary>
-        ''' Needs a primary key on the table, which InitClass does not set; without one Find throws
-        ''' MissingPrimaryKeyException. Returns Nothing for an unknown UserID.
+        ''' Uses the primary key InitClass sets on UserID. Returns Nothing for an unknown UserID.
         ''' </summary>
         Public Function FindByPrimaryKey(ByVal UserID As Integer) As UserRow
             Return CType(Me.Rows.Find(New Object() {UserID}), UserRow)
@@ -202,6 +201,7 @@ Namespace Schema
             Me.m_PasswordColumn.AllowDBNull = True
             Me.m_PasswordColumn.Caption = "Password"
             Me.m_PasswordColumn.DefaultValue = String.Empty
+            Me.PrimaryKey = New DataColumn() {Me.m_UserIDColumn}
         End Sub
 
         Public Function NewUserRow() As UserRow

@@ -286,8 +286,6 @@ Namespace Schema
             Me.Locale = ds.Locale
             Me.CaseSensitive = ds.CaseSensitive
             Me.EnforceConstraints = ds.EnforceConstraints
-            Me.Merge(ds, False, System.Data.MissingSchemaAction.Add)
-            Me.InitVars()
             If (Not (ds.Tables("CategoryTable")) Is Nothing) Then
                 Tables.Add(New CategoryTable(ds.Tables("CategoryTable")))
             End If
@@ -330,6 +328,9 @@ Namespace Schema
             If (Not (ds.Tables("UserTable")) Is Nothing) Then
                 Tables.Add(New UserTable(ds.Tables("UserTable")))
             End If
+            ' The typed tables are in place first, so Merge fills them by name and InitVars binds them.
+            Me.Merge(ds, False, System.Data.MissingSchemaAction.Add)
+            Me.InitVars()
         End Sub
 
         ''' <summary>
