@@ -51,15 +51,17 @@ Public Class MainWindowTests
 
     ''' <summary>
     ''' Print from the menu on all rows: the print dialog answered OK, this machine has no printer,
-    ''' so the list says so; then the grid drawn page by page as the list's print job draws it.
+    ''' so the list says so, and the dialog worked on the job's own printer settings; then the grid
+    ''' drawn page by page as the list's print job draws it.
     ''' </summary>
-    Private Shared Sub PrintsTheRows(ByVal grid As DataGridView, ByVal print As ToolStripMenuItem)
+    Private Shared Sub PrintsTheRows(ByVal grid As DataGridView, ByVal print As ToolStripMenuItem, ByVal dialog As PrintDialog)
         grid.SelectAll()
         Answer(DialogResult.OK)
         Using boxes As New MessageBoxAnswers
             print.PerformClick()
             Assert.Equal({"No printer is installed, or the printer settings are not valid."}, boxes.Texts)
         End Using
+        Assert.Same(dialog.PrinterSettings, dialog.Document.PrinterSettings)
         Dim printer As New DataGridPrinter(grid, New PrintDocument)
         Dim pages As Integer = 1
         Using page As New Bitmap(300, 160), g As Graphics = Graphics.FromImage(page)
@@ -95,7 +97,7 @@ Public Class MainWindowTests
         list.Reload("Name='Alpha'")
         Assert.Equal({"Alpha"}, Names(grid))
         list.Reload("")
-        PrintsTheRows(grid, list.cmiPrint)
+        PrintsTheRows(grid, list.cmiPrint, list.PrintDialog1)
 
         grid.ClearSelection()
         list.cmiSelectAll.PerformClick()
@@ -121,7 +123,7 @@ Public Class MainWindowTests
         list.Reload("Name='Write'")
         Assert.Equal({"Write"}, Names(grid))
         list.Reload("")
-        PrintsTheRows(grid, list.cmiPrint)
+        PrintsTheRows(grid, list.cmiPrint, list.PrintDialog1)
 
         grid.ClearSelection()
         list.cmiSelectAll.PerformClick()
@@ -140,7 +142,7 @@ Public Class MainWindowTests
         list.Databind(New UserEventArgs(New User With {.UserID = aaron}))
         Assert.Equal({"aaron"}, Names(grid))
         list.Reload("")
-        PrintsTheRows(grid, list.cmiPrint)
+        PrintsTheRows(grid, list.cmiPrint, list.PrintDialog1)
 
         grid.ClearSelection()
         list.cmiSelectAll.PerformClick()

@@ -104,6 +104,7 @@ Public Class ProjectList
             Dim oProjectTable As Schema.ProjectTable = ProjectManager.GetProjectTableWhere(where)
             ProjectsGrid1.DataBind(oProjectTable)
         Catch ex As Exception
+            LogError.Write(ex.Message)
         End Try
     End Sub
 
@@ -227,6 +228,7 @@ Public Class ProjectList
             f.Databind(New ProjectEventArgs(pProject))
 
             f.ShowDialog()
+            f.Dispose()
             Me.Databind()
         Catch ex As Exception
         End Try
@@ -247,6 +249,7 @@ Public Class ProjectList
             Dim pProject As New Project(oItem)
             f.Databind(New ProjectEventArgs(pProject))
             f.ShowDialog()
+            f.Dispose()
             Me.Databind()
             ' Binding leaves the first row selected; clearing it keeps only the remembered row
             ' selected, and setting CurrentCell scrolls to it.
@@ -266,6 +269,7 @@ Public Class ProjectList
             Dim dataTable As Schema.ProjectTable = TryCast(ProjectsGrid1.DataSource, Schema.ProjectTable)
             ' A new printer per job starts its page and row counters fresh.
             DataGridPrinter1 = New DataGridPrinter(ProjectsGrid1, document)
+            PrintDialog1.Document = document
 
             Dim result As DialogResult = PrintDialog1.ShowDialog()
             Me.Refresh()

@@ -105,6 +105,7 @@ Public Class TaskList
             Dim oTaskTable As Schema.TaskTable = TaskManager.GetTaskTableWhere(where)
             TasksGrid1.DataBind(oTaskTable)
         Catch ex As Exception
+            LogError.Write(ex.Message)
         End Try
     End Sub
 
@@ -238,6 +239,7 @@ Public Class TaskList
             f.Databind(New TaskEventArgs(pTask))
 
             If f.ShowDialog() = DialogResult.OK Then Databind()
+            f.Dispose()
         Catch ex As Exception
         End Try
     End Sub
@@ -257,6 +259,7 @@ Public Class TaskList
             Dim pTask As New Task(oItem)
             f.Databind(New TaskEventArgs(pTask))
             f.ShowDialog()
+            f.Dispose()
             Me.Databind()
             ' Binding leaves the first row selected; clearing it keeps only the remembered row
             ' selected, and setting CurrentCell scrolls to it.
@@ -276,6 +279,7 @@ Public Class TaskList
             Dim dataTable As Schema.TaskTable = TryCast(TasksGrid1.DataSource, Schema.TaskTable)
             ' A new printer per job starts its page and row counters fresh.
             DataGridPrinter1 = New DataGridPrinter(TasksGrid1, document)
+            PrintDialog1.Document = document
 
             Dim result As DialogResult = PrintDialog1.ShowDialog()
             Me.Refresh()

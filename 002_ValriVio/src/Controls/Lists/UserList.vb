@@ -61,7 +61,7 @@ Public Class UserList
 
     ''' <summary>
     ''' With no filter, all positive user IDs are listed; a filter replaces that condition rather
-    ''' than adding to it, and the sort by name is always appended. Any failure is swallowed and the
+    ''' than adding to it, and the sort by name is always appended. Any failure is logged and the
     ''' grid keeps its previous rows.
     ''' </summary>
     Public Sub Databind()
@@ -76,6 +76,7 @@ Public Class UserList
             dt = Managers.UserManager.GetUserTableWhere(SortSpec)
             UsersGrid1.DataBind(dt)
         Catch ex As Exception
+            LogError.Write(ex.Message)
         End Try
     End Sub
 
@@ -222,6 +223,7 @@ Public Class UserList
             Users = TryCast(UsersGrid1.DataSource, Schema.UserTable)
 
             DataGridPrinter1 = New DataGridPrinter(UsersGrid1, printDoc)
+            PrintDialog1.Document = printDoc
 
             ' The printer is built first, but nothing prints unless the dialog returns OK.
             Dim result As DialogResult = PrintDialog1.ShowDialog()
