@@ -74,6 +74,16 @@ Public Class TaskDialogTests
     End Sub
 
     <Fact>
+    Public Sub DropOnTheEmptyGridMakesATaskOfTheSettingsProject()
+        Ui.WhenShown(Of FrmAdd)(Sub(f)
+                                    f.txtSummary.Text = "First"
+                                    f.btnOK.PerformClick()
+                                End Sub)
+        Raise("OnDragDrop", New DragEventArgs(New DataObject(DataFormats.Text, "Dropped text"), 0, 0, 0, DragDropEffects.All, DragDropEffects.Copy))
+        Assert.Equal("My Project", TaskManager.GetTasksWhere("[Summary]='First'").Single.Project.Name)
+    End Sub
+
+    <Fact>
     Public Sub OpenShowsTheTaskOnceSavesItAndCompletesItsSubTasksAtFullProgress()
         Dim parent As Integer = TaskManager.Insert(New Business.Task With {.Summary = "Parent", .Number = "T-7", .Description = "Plan it", .ProjectID = 1,
                                                    .DueDate = #3/1/2030#, .Progress = 40, .StateID = 4, .PriorityID = 2, .UserID = m_Bob})

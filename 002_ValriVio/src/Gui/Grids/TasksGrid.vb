@@ -27,9 +27,11 @@ Public Class TasksGrid
             myImage = m_HtImages.Item(ImageName)
         Else
             Try
-                myImage = Drawing.Image.FromFile(c_PriorityImagesPath & ImageName & ".gif")
+                myImage = Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, c_PriorityImagesPath & ImageName & ".gif"))
                 m_HtImages.Add(ImageName, myImage)
             Catch
+                ' Kept as missing, so the message comes once and not on every repaint.
+                m_HtImages.Add(ImageName, Nothing)
                 MessageBox.Show(m_ResourceManager.GetString("The_image_file") & " " & Application.StartupPath & "\Images\" & ImageName & m_ResourceManager.GetString("gif_was_not_found"), m_ResourceManager.GetString("File_Not_Found"))
                 LogError.Write(m_ResourceManager.GetString("The_image_file") & " " & Application.StartupPath & "\Images\" & ImageName & m_ResourceManager.GetString("gif_was_not_found"))
                 Exit Sub
@@ -180,6 +182,7 @@ Public Class TasksGrid
                 End If
             End If
         Catch ex As Exception
+            LogError.Write(ex.Message & vbCrLf & ex.StackTrace)
         End Try
     End Sub
 
@@ -209,6 +212,7 @@ Public Class TasksGrid
             Dim myTaskForm As New ValriVio.Forms.Tasks.FrmEdit
             myTaskForm.Databind(New EventArgs.TaskEventArgs(selectedTask))
             myTaskForm.ShowDialog()
+            myTaskForm.Dispose()
             Reload()
         Catch ex As Exception
             LogError.Write(ex.Message & vbCrLf & ex.StackTrace)
@@ -216,13 +220,16 @@ Public Class TasksGrid
     End Sub
 
     Public Sub CreateNew(Optional ByVal description As String = "(blank)")
-        Dim selectedProject As Integer = CType(m_TaskTable.Rows(0)(ValriVio.Columns.Task.ProjectID), Integer)
+        ' The first listed task's project, else (an empty list) the settings' project.
+        Dim selectedProject As Integer = My.Settings.ProjectID
+        If m_TaskTable IsNot Nothing AndAlso m_TaskTable.Rows.Count > 0 Then selectedProject = CType(m_TaskTable.Rows(0)(ValriVio.Columns.Task.ProjectID), Integer)
 
         Dim newTask As New Business.Task(-1, -1, String.Empty, Now.AddDays(30), Now, Now, description, _
             Now.AddDays(31), 30, 400, False, "New Task1", Guid.NewGuid.ToString, -1, 1, 0, selectedProject, 1, Now.AddDays(1), 1, String.Empty, MyCache.CurrentUser.UserID)
         Dim myTaskForm As New ValriVio.Forms.Tasks.FrmAdd
         myTaskForm.Databind(New EventArgs.TaskEventArgs(newTask))
         Dim result As DialogResult = myTaskForm.ShowDialog()
+        myTaskForm.Dispose()
         If result <> DialogResult.Cancel Then Reload()
     End Sub
 
