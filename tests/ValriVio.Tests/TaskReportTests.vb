@@ -29,7 +29,7 @@ Public Class TaskReportTests
         Dim other As Integer = ProjectManager.Insert(New Business.Project With {.Name = "Other"})
         Dim plan As Integer = TaskManager.Insert(New Business.Task With {.Name = "Plan", .Number = "T-1", .Summary = "Plan it", .ProjectID = 1, .StateID = 4, .PriorityID = 2, .DueDate = #3/1/2010#})
         TaskManager.Insert(New Business.Task With {.Name = "Do", .Summary = "Do it", .ProjectID = 1, .ParentID = plan, .CategoryID = 0})
-        TaskManager.Insert(New Business.Task With {.Name = "Elsewhere", .ProjectID = other})
+        TaskManager.Insert(New Business.Task With {.Name = "Elsewhere", .ProjectID = other, .PriorityID = 0})
         Dim main As New FrmMain
         main.Show()
         Dim rows As String()() = Generated(Sub() main.mnuTaskReport.PerformClick())
@@ -42,7 +42,7 @@ Public Class TaskReportTests
                      {cell("Do", "Name"), cell("Do", "Category"), cell("Do", "Parent"), cell("Do", "Summary"), cell("Do", "Project"), cell("Do", "State"), cell("Do", "Priority"), cell("Do", "User")})
         Assert.Equal({"T-1", "General", "", "In Progress", "Medium", #3/1/2010#.ToString, "admin"},
                      {cell("Plan", "Number"), cell("Plan", "Category"), cell("Plan", "Parent"), cell("Plan", "State"), cell("Plan", "Priority"), cell("Plan", "Due Date"), cell("Plan", "User")})
-        Assert.Equal("Other", cell("Elsewhere", "Project"))
+        Assert.Equal({"", "Other"}, {cell("Elsewhere", "Priority"), cell("Elsewhere", "Project")})
 
         Dim report As IReport = New Reports.TaskReport With {.FilterBy = "[ProjectID]=1", .OrderBy = "ORDER BY [Name]"}
         Assert.Equal({"Name", "Do", "Plan"}, Generated(AddressOf report.Generate).Select(Function(r) r(0)))

@@ -241,7 +241,7 @@ Namespace Reports
             col14.CellType = CellTypeEnum.StringType
             Row.Cells.Add(col14)
             col15 = New Cell
-            col15.Value = task.Priority.Name.ToString
+            If task.Priority IsNot Nothing Then col15.Value = task.Priority.Name.ToString
             col15.CellType = CellTypeEnum.StringType
             Row.Cells.Add(col15)
             col16 = New Cell
@@ -249,7 +249,7 @@ Namespace Reports
             col16.CellType = CellTypeEnum.StringType
             Row.Cells.Add(col16)
             col17 = New Cell
-            col17.Value = task.Project.Name.ToString
+            If task.Project IsNot Nothing Then col17.Value = task.Project.Name.ToString
             col17.CellType = CellTypeEnum.StringType
             Row.Cells.Add(col17)
             col18 = New Cell
@@ -261,7 +261,7 @@ Namespace Reports
             col19.CellType = CellTypeEnum.StringType
             Row.Cells.Add(col19)
             col20 = New Cell
-            col20.Value = task.State.Name.ToString
+            If task.State IsNot Nothing Then col20.Value = task.State.Name.ToString
             col20.CellType = CellTypeEnum.StringType
             Row.Cells.Add(col20)
             col21 = New Cell
@@ -269,7 +269,7 @@ Namespace Reports
             col21.CellType = CellTypeEnum.StringType
             Row.Cells.Add(col21)
             col23 = New Cell
-            col23.Value = task.User.Name.ToString
+            If task.User IsNot Nothing Then col23.Value = task.User.Name.ToString
             col23.CellType = CellTypeEnum.StringType
             Row.Cells.Add(col23)
           Catch ex As Exception
