@@ -71,6 +71,11 @@ Public Class TaskDialogTests
         Assert.Equal(#5/1/2031#, task.DueDate.Date)
         Assert.Equal(30, task.Progress)
         Pick("Plan")
+
+        ' The owner-drawn priority list with nothing selected draws no item.
+        Using f As New FrmAdd, page As New Drawing.Bitmap(100, 20), g As Drawing.Graphics = Drawing.Graphics.FromImage(page)
+            GetType(ComboBox).GetMethod("OnDrawItem", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.cbPriority, {New DrawItemEventArgs(g, f.Font, New Drawing.Rectangle(0, 0, 100, 20), -1, DrawItemState.None)})
+        End Using
     End Sub
 
     <Fact>

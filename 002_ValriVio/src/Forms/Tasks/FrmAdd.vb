@@ -108,11 +108,13 @@ Public Class FrmAdd
     Private Sub cbPriority_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles cbPriority.DrawItem
         e.DrawBackground()
         e.DrawFocusRectangle()
+        ' Index -1: no item selected, so there is no image or text to draw.
+        If e.Index < 0 Then Exit Sub
         ' Image and text are picked by item position, so the priority list must line up with the
         ' three entries added in Load.
         e.Graphics.DrawImage(m_ImageList.Images(e.Index), New Point(e.Bounds.X, e.Bounds.Y))
         ' Text starts four pixels past the image width, e.g. a 16 px icon puts it at x = 20.
-        e.Graphics.DrawString(CStr(m_TextList(e.Index)), e.Font, New SolidBrush(Color.Black), CSng(m_ImageList.Images(e.Index).Width + 4), CSng(e.Bounds.Top + 1))
+        e.Graphics.DrawString(CStr(m_TextList(e.Index)), e.Font, Brushes.Black, CSng(m_ImageList.Images(e.Index).Width + 4), CSng(e.Bounds.Top + 1))
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click

@@ -24,7 +24,7 @@ Partial Public Class FrmEdit
             If Thread.CurrentThread.CurrentUICulture.TwoLetterISOLanguageName = "de" Then
                 ' Both branches show only today's date in the short date pattern. The German
                 ' branch first formats the date with a two-digit year and parses it back.
-                Me.lblChangedOn.Text = String.Format("{0:d}", Convert.ToDateTime(Now.ToString("dd/MM/yy")))
+                Me.lblChangedOn.Text = String.Format("{0:d}", Date.ParseExact(Now.ToString("dd/MM/yy"), "dd/MM/yy", Nothing))
             Else
                 Me.lblChangedOn.Text = String.Format("{0:d}", Now())
             End If
@@ -239,7 +239,7 @@ Partial Public Class FrmEdit
         ' Cache.AllPriorities. An Index of -1 means no item is being drawn, and it falls back to
         ' the first entry.
         e.Graphics.DrawImage(Me.m_ImageList.Images(indx), New Point(e.Bounds.X, e.Bounds.Y))
-        e.Graphics.DrawString(CType(Me.m_TextList(indx), String), e.Font, New SolidBrush(Color.Black), _
+        e.Graphics.DrawString(CType(Me.m_TextList(indx), String), e.Font, Brushes.Black, _
                                 Me.m_ImageList.Images(indx).Width + 4, e.Bounds.Top + 1)
     End Sub
 #End Region
