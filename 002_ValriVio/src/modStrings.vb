@@ -362,8 +362,8 @@ Left(OrigString, lenCharsToRemove) = CharToTrim
     End Sub
 
     ''' <summary>
-    ''' Appends a number straight after the base name until no such file exists: "report.txt" gives
-    ''' "report1.txt", then "report2.txt".
+    ''' Appends a number straight after the base name until no such file exists in the same folder:
+    ''' "report.txt" gives "report1.txt", then "report2.txt".
     ''' </summary>
     Public Function VerifyFileName(ByVal Currentname As String) As String
         Try
@@ -374,7 +374,7 @@ Left(OrigString, lenCharsToRemove) = CharToTrim
             If Not IsExist(Currentname) Then Return Currentname
 
             Extension = Path.GetExtension(Currentname)
-            NewFileName = Path.GetFileNameWithoutExtension(Currentname)
+            NewFileName = Path.Combine(Path.GetDirectoryName(Currentname), Path.GetFileNameWithoutExtension(Currentname))
             intFileNum = 1
             blnHasCopy = True
 

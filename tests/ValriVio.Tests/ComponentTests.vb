@@ -150,12 +150,22 @@ Public Class ComponentTests
 
             Try
                 box.SaveAs(file)
+                box.AppendText("!")
+                box.Save()
                 dirty = 0
                 back.OpenFile(file)
-                Assert.Equal("Hello world", back.Text.TrimEnd(ChrW(10)))
+                Assert.Equal("Hello world!", back.Text.TrimEnd(ChrW(10)))
                 Assert.Equal(0, dirty)
                 back.Select(0, 5)
                 Assert.Equal(FontStyle.Bold Or FontStyle.Underline, back.SelectionFont.Style)
+
+                ' A file that can't be read is reported, and edits still mark the document dirty.
+                Using boxes As New MessageBoxAnswers
+                    back.OpenFile(file & ".missing")
+                    Assert.Single(boxes.Texts)
+                End Using
+                back.AppendText("?")
+                Assert.Equal(1, dirty)
             Finally
                 IO.File.Delete(file)
             End Try
@@ -166,9 +176,12 @@ Public Class ComponentTests
             Assert.Equal(14.0F, box.SelectionFont.Size)
             Assert.Equal(Color.Red.ToArgb, box.SelectionColor.ToArgb)
 
-            ' Here there is no printer: Print gives up quietly, and its pages are drawn on bitmaps.
+            ' Here there is no printer: Print says so, and its pages are drawn on bitmaps.
             box.Text = String.Join(vbLf, Enumerable.Range(1, 80).Select(Function(i) "line " & i))
-            box.Print()
+            Using boxes As New MessageBoxAnswers
+                box.Print()
+                Assert.Single(boxes.Texts)
+            End Using
             Dim pages As List(Of Bitmap) = New PagePrint(box.Text) With {.Font = New Font("Tahoma", 10)}.Pages
             Assert.Equal(2, pages.Count)
             Assert.InRange(InkWidth(pages(0), New Rectangle(100, 100, 650, 900)), 40, 650)
@@ -191,6 +204,7 @@ Public Class ComponentTests
             End Using
             Assert.Equal("new text more", IO.File.ReadAllText(Path.Combine(dir, "Note.txt")))
             Assert.Equal("new text", IO.File.ReadAllText(Path.Combine(dir, "Note1.txt")))
+            Assert.Equal(Path.Combine(dir, "Note2.txt"), modStrings.VerifyFileName(Path.Combine(dir, "Note.txt")))
         Finally
             Directory.Delete(dir, True)
         End Try

@@ -562,9 +562,8 @@ Namespace Gui.Components
             ' A new delegate for the same method compares equal, so RemoveHandler detaches the one
             ' added earlier. Loading then does not mark the document dirty.
             RemoveHandlers() 'Remove Handlers so textchanged isn't raised when the document is loaded.
-            ' Only an exact lowercase ".txt" extension loads as plain text; anything else is
-            ' parsed as RTF.
-            If System.IO.Path.GetExtension(Filename) = ".txt" Then
+            ' A ".txt" extension, in any case, loads as plain text; anything else is parsed as RTF.
+            If System.IO.Path.GetExtension(Filename).ToLowerInvariant = ".txt" Then
                 LoadFile(Filename, RichTextBoxStreamType.PlainText)
             Else
                 LoadFile(Filename, RichTextBoxStreamType.RichText)
@@ -573,6 +572,9 @@ Namespace Gui.Components
             InitializeHandlers()
 
         Catch ex As Exception
+            ' Dirty tracking goes on, and Open reports the failure.
+            InitializeHandlers()
+            Throw
         End Try
 
     End Sub
@@ -608,6 +610,7 @@ Namespace Gui.Components
             printer.Print()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Print", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -680,15 +683,17 @@ Namespace Gui.Components
             ' numbered unique name. After this, saves write to the given name as is.
             If IsNew Then UniqueFileName = VerifyFileName(Filename)
 
-            ' Only an exact lowercase ".txt" extension saves plain text; any other extension is
-            ' written as RTF.
-            If System.IO.Path.GetExtension(UniqueFileName) = ".txt" Then
+            ' A ".txt" extension, in any case, saves plain text; any other extension is written as
+            ' RTF.
+            If System.IO.Path.GetExtension(UniqueFileName).ToLowerInvariant = ".txt" Then
                 SaveFile(UniqueFileName, RichTextBoxStreamType.PlainText)
             Else
                 SaveFile(UniqueFileName, RichTextBoxStreamType.RichText)
             End If
             IsNew = False
             IsDirty = False
+            ' Later saves go to the file just written.
+            EditorFilePath = UniqueFileName
         Catch ioex As System.UnauthorizedAccessException
             MessageBox.Show("Sorry, you don't have the necessary permissions for creating a file here.", _
                             "Save File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
