@@ -22,23 +22,26 @@ Friend Class ChartDrawing
             For Each i1 As ChartItem In Me.m_Parent.List
                 Dim rcShadow As Rectangle = New Rectangle(rc.Location, rc.Size)
                 rcShadow.Offset(i, i)
+                Dim shadow As New HatchBrush(Drawing2D.HatchStyle.Percent50, i1.Color)
                 If i1.IsExpanded Then
                     Dim rcShadow2 As Rectangle = New Rectangle(rcShadow.Location, rcShadow.Size)
                     rcShadow2.Offset(i1.ExpandOffset.X, i1.ExpandOffset.Y)
-                    Me.DrawShape(g, New HatchBrush(Drawing2D.HatchStyle.Percent50, i1.Color), rcShadow2, i1)
+                    Me.DrawShape(g, shadow, rcShadow2, i1)
                 Else
-                    Me.DrawShape(g, New HatchBrush(Drawing2D.HatchStyle.Percent50, i1.Color), rcShadow, i1)
+                    Me.DrawShape(g, shadow, rcShadow, i1)
                 End If
+                shadow.Dispose()
             Next
         Next
 
         For Each i1 As ChartItem In Me.m_Parent.List
             Dim rcExpand As Rectangle = New Rectangle(rc.Location, rc.Size)
+            Dim fill As New SolidBrush(i1.Color)
             If i1.IsExpanded Then
                 rcExpand.Offset(i1.ExpandOffset.X, i1.ExpandOffset.Y)
                 ' HitTest also gets the unshifted area of an expanded item, so both its old and
                 ' shifted positions carry its colour there.
-                Me.DrawShape(HitTest, New SolidBrush(i1.Color), rc, i1)
+                Me.DrawShape(HitTest, fill, rc, i1)
             End If
             Dim b As Brush = Nothing
             If (i1.IsOver) Then
@@ -47,7 +50,9 @@ Friend Class ChartDrawing
                 b = New LinearGradientBrush(rcExpand, i1.Color, i1.HighlightColor, LinearGradientMode.Horizontal)
             End If
             Me.DrawShape(g, b, rcExpand, i1)
-            Me.DrawShape(HitTest, New SolidBrush(i1.Color), rcExpand, i1)
+            Me.DrawShape(HitTest, fill, rcExpand, i1)
+            b.Dispose()
+            fill.Dispose()
         Next
 
         ' 10 + 3 + 1 = 14 pixels, added to every label position.
@@ -59,6 +64,7 @@ Friend Class ChartDrawing
         ' i.Value * 100 is Integer arithmetic, but "/" returns a Double. For example, 25 of 80
         ' shows "31%", and a zero total gives infinity or NaN text rather than an exception.
         Dim TotalValue As Integer = Me.m_Parent.TotalValue
+        Dim fore As New SolidBrush(Me.m_Parent.ForeColor)
 
         For Each i As ChartItem In List
 
@@ -85,9 +91,10 @@ Friend Class ChartDrawing
             If i.IsExpanded Then Shift.X += i.ExpandOffset.X : Shift.Y += i.ExpandOffset.Y
             ' The label and value are stacked as one block centred on CenterPoint, with the label
             ' on top.
-            g.DrawString(Label, Me.m_Parent.Font, New SolidBrush(Me.m_Parent.ForeColor), pos.X - sfLabel.Width / 2 + Shift.X, pos.Y - (sfLabel.Height + sfValue.Height) / 2 + Shift.Y)
-            g.DrawString(Value, Me.m_Parent.Font, New SolidBrush(Me.m_Parent.ForeColor), pos.X - sfValue.Width / 2 + Shift.X, pos.Y - (sfLabel.Height + sfValue.Height) / 2 + sfLabel.Height + Shift.Y)
+            g.DrawString(Label, Me.m_Parent.Font, fore, pos.X - sfLabel.Width / 2 + Shift.X, pos.Y - (sfLabel.Height + sfValue.Height) / 2 + Shift.Y)
+            g.DrawString(Value, Me.m_Parent.Font, fore, pos.X - sfValue.Width / 2 + Shift.X, pos.Y - (sfLabel.Height + sfValue.Height) / 2 + sfLabel.Height + Shift.Y)
         Next
+        fore.Dispose()
     End Sub
 
     Public Overridable Function GetChartRectangle(ByVal Width As Integer, ByVal Height As Integer) As Rectangle
@@ -148,7 +155,7 @@ Friend Class BarDrawing
     Public Overrides Sub DrawEmptyChart(ByVal g As Graphics, ByVal rc As Rectangle)
         If rc.Width <= 1 Or rc.Height <= 1 Then Exit Sub
 
-        g.DrawRectangle(New Pen(Color.DarkGray), rc)
+        g.DrawRectangle(Pens.DarkGray, rc)
     End Sub
 
 End Class
