@@ -68,9 +68,12 @@ Friend NotInheritable Class Host
     command.Connection = connection
     command.CommandText = sql
     connection.Open()
-    Update = command.ExecuteNonQuery()
-    connection.Close()
-    connection.Dispose()
+    Try
+      Update = command.ExecuteNonQuery()
+    Finally
+      connection.Close()
+      connection.Dispose()
+    End Try
   End Function
 
   '============================================
@@ -91,17 +94,20 @@ Friend NotInheritable Class Host
     command.Connection = connection
     command.CommandText = sql
     connection.Open()
-    command.ExecuteNonQuery()
+    Try
+      command.ExecuteNonQuery()
 
-    If GetID Then
-      'Retrieve the last record inserted
-      'This only works if there is an identify field
-      command.CommandText = "SELECT @@IDENTITY"
-      Insert = CType(command.ExecuteScalar(), Long)
-    End If
+      If GetID Then
+        'Retrieve the last record inserted
+        'This only works if there is an identify field
+        command.CommandText = "SELECT @@IDENTITY"
+        Insert = CType(command.ExecuteScalar(), Long)
+      End If
 
-    connection.Close()
-    connection.Dispose()
+    Finally
+      connection.Close()
+      connection.Dispose()
+    End Try
 
   End Function
 
@@ -151,9 +157,12 @@ Friend NotInheritable Class Host
     command.Connection = connection
     command.CommandText = sql
     connection.Open()
-    GetScalar = command.ExecuteScalar()
-    connection.Close()
-    connection.Dispose()
+    Try
+      GetScalar = command.ExecuteScalar()
+    Finally
+      connection.Close()
+      connection.Dispose()
+    End Try
   End Function
 
 End Class
