@@ -97,7 +97,7 @@ Public Class FrmAdd
             Return False
         End If
 
-        Dim _reg As New System.Text.RegularExpressions.Regex("\w+([-+.]\w+)*@\w+([-.]\w+)*\.\w+([-.]\w+)*", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        Dim _reg As New System.Text.RegularExpressions.Regex("^\w+([-+.]\w+)*@\w+([-.]\w+)*\.\w+([-.]\w+)*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
 
         If _reg.IsMatch(Me.txtUserEmail.Text) = False Then
             MessageBox.Show(m_ResourceManager.GetString("Email_address_is_not_valid"))

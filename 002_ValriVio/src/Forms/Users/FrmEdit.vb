@@ -123,7 +123,7 @@ Public Class FrmEdit
         End If
 
         ' now lets verify the email address is valid
-        Dim EmailExpression As New Regex("\w+([-+.]\w+)*@\w+([-.]\w+)*\.\w+([-.]\w+)*", _
+        Dim EmailExpression As New Regex("^\w+([-+.]\w+)*@\w+([-.]\w+)*\.\w+([-.]\w+)*$", _
                                          RegexOptions.IgnoreCase)
 
         If Not (EmailExpression.IsMatch(txtUserEmail.Text)) Then
