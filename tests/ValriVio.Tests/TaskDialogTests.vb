@@ -79,7 +79,11 @@ Public Class TaskDialogTests
     End Sub
 
     <Fact>
-    Public Sub DropOnTheEmptyGridMakesATaskOfTheSettingsProject()
+    Public Sub EmptyGridDeletesNothingAndADropMakesATaskOfTheSettingsProject()
+        Using boxes As New MessageBoxAnswers(DialogResult.Yes)
+            Raise("OnKeyDown", New KeyEventArgs(Keys.Delete))
+            Assert.Single(boxes.Texts)
+        End Using
         Ui.WhenShown(Of FrmAdd)(Sub(f)
                                     f.txtSummary.Text = "First"
                                     f.btnOK.PerformClick()

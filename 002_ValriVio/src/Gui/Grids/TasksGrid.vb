@@ -125,7 +125,7 @@ Public Class TasksGrid
                 Dim myTaskID As Integer = GetSelectedTaskID()
                 Dim myTask As Business.Task = Managers.TaskManager.GetByPrimaryKey(myTaskID)
                 If Not myTask Is Nothing Then myTask.IsDeleted = True
-                Managers.TaskManager.Update(myTask)
+                If Not myTask Is Nothing Then Managers.TaskManager.Update(myTask)
                 Reload()
             End If
         End If
