@@ -124,8 +124,10 @@ Public Class TasksGrid
             If MsgResult = DialogResult.Yes Then
                 Dim myTaskID As Integer = GetSelectedTaskID()
                 Dim myTask As Business.Task = Managers.TaskManager.GetByPrimaryKey(myTaskID)
-                If Not myTask Is Nothing Then myTask.IsDeleted = True
-                If Not myTask Is Nothing Then Managers.TaskManager.Update(myTask)
+                If Not myTask Is Nothing Then
+                    myTask.IsDeleted = True
+                    Managers.TaskManager.Update(myTask)
+                End If
                 Reload()
             End If
         End If
