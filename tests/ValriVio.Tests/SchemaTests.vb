@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Runtime.Serialization.Formatters.Binary
-Imports System.Xml.Serialization
 Imports ValriVio.Common
 Imports ValriVio.Schema
 
@@ -51,7 +50,7 @@ Public Class SchemaTests
         Assert.Equal(1, copy.TeamTable.Count)
 
         ' The same through XML, as a web service carries it.
-        Dim xml As New XmlSerializer(GetType(dbTeamDataset))
+        Dim xml As New Xml.Serialization.XmlSerializer(GetType(dbTeamDataset))
         Dim text As New StringWriter
         xml.Serialize(text, ds)
         Dim fromXml As dbTeamDataset = CType(xml.Deserialize(New StringReader(text.ToString)), dbTeamDataset)
