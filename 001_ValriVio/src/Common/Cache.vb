@@ -181,11 +181,11 @@ Public Class Cache
     ''' Drops one cached list so that its next read reloads from its manager. Lists already handed
     ''' out are not touched and keep their old contents.
     ''' </summary>
-    Public Shared Sub Invalidate(ByVal view As Domains)
+    Public Shared Sub Invalidate(ByVal domain As Domains)
 
         ' A Domains value with no Case below is ignored without error. A new cached list needs its
         ' own field, property and Case here, or it can never be reloaded.
-        Select Case view
+        Select Case domain
             Case Domains.Categories
                 _Categories = Nothing
             Case Domains.CostTypes

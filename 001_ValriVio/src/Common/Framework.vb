@@ -92,12 +92,12 @@ Namespace Common
       Insert(sql, False)
     End Sub
     ''' <summary>
-    ''' RequestID travels as IsIndentity so the handler knows to put the new identity value in Data.
+    ''' RequestIdentity travels as IsIdentity so the handler knows to put the new identity value in Data.
     ''' The Sub overload discards that value.
     ''' </summary>
-    Friend Shared Shadows Function Insert(ByVal sql As String, ByVal RequestID As Boolean) As Long
+    Friend Shared Shadows Function Insert(ByVal sql As String, ByVal RequestIdentity As Boolean) As Long
 
-      Dim dre As New DataRequestEventArgs(sql, RequestID)
+      Dim dre As New DataRequestEventArgs(sql, RequestIdentity)
 
       'Get affected records
       RaiseEvent RequestInsert(dre)
@@ -237,14 +237,14 @@ Namespace Common
   Public Class DataRequestEventArgs
     Inherits ComponentModel.CancelEventArgs
 
-    Public Sub New(ByVal sql As String, Optional ByVal RequestIndentity As Boolean = False)
+    Public Sub New(ByVal sql As String, Optional ByVal RequestIdentity As Boolean = False)
       m_Request = sql
-      m_RequestID = RequestIndentity
+      m_RequestIdentity = RequestIdentity
       m_Result = DataLayerResult.None
     End Sub
 
     ''' <summary>
-    ''' This form leaves Request empty and IsIndentity False; it carries a result and a user instead
+    ''' This form leaves Request empty and IsIdentity False; it carries a result and a user instead
     ''' of a query.
     ''' </summary>
     Public Sub New(ByVal Response As DataLayerResult, ByVal RequestUser As Business.User)
@@ -254,7 +254,7 @@ Namespace Common
 
 
     Private m_Request As String = String.Empty
-    Private m_RequestID As Boolean = False
+    Private m_RequestIdentity As Boolean = False
     Private m_Data As Object = Nothing
     Private m_Result As DataLayerResult = DataLayerResult.None
     Private m_User As Business.User = Nothing
@@ -264,9 +264,9 @@ Namespace Common
         Return m_Request
       End Get
     End Property
-    Public ReadOnly Property IsIndentity() As Boolean
+    Public ReadOnly Property IsIdentity() As Boolean
       Get
-        Return m_RequestID
+        Return m_RequestIdentity
       End Get
     End Property
     Public Property Data() As Object
@@ -322,9 +322,9 @@ Namespace Common
     Private Sub New()
     End Sub
 
-    Public Sub New(ByVal args As Model)
+    Public Sub New(ByVal model As Model)
 
-      m_Model = args
+      m_Model = model
 
       ' The first matching TypeOf wins, so if one of these types derives from another, the derived
       ' type must be tested before its base. Any other model gives Domains.None and leaves the
@@ -364,9 +364,9 @@ Namespace Common
       InitializeFilter()
     End Sub
 
-    Public Sub New(ByVal args As Domains)
+    Public Sub New(ByVal domain As Domains)
 
-      m_Domain = args
+      m_Domain = domain
 
       ' A domain with no case here, Domains.None included, leaves Model as Nothing.
       Select Case m_Domain
@@ -407,10 +407,10 @@ Namespace Common
     ''' Nothing checks that the model belongs to the given domain; the filter follows the domain
     ''' alone.
     ''' </summary>
-    Public Sub New(ByVal view As Domains, ByVal args As Model)
+    Public Sub New(ByVal domain As Domains, ByVal model As Model)
 
-      m_Domain = view
-      m_Model = args
+      m_Domain = domain
+      m_Model = model
       InitializeFilter()
     End Sub
 
@@ -1072,8 +1072,7 @@ Namespace Common
       If bNullObject Then
         ' A missing value or one that IsDate rejects maps to this fixed date rather than
         ' DateTime.MinValue. Callers detect a missing date by comparing against it.
-        Dim pre As New DateTime(1918, 1, 1)
-        Return pre
+        Return New DateTime(1918, 1, 1)
       End If
 
       Return Convert.ToDateTime(o)

@@ -140,7 +140,7 @@ Friend NotInheritable Class Server
 
 
     Private Shared Sub OnRequestInsert(ByRef e As DataRequestEventArgs)
-        e.Data = Host.Insert(e.Request, e.IsIndentity)
+        e.Data = Host.Insert(e.Request, e.IsIdentity)
     End Sub
 
 
