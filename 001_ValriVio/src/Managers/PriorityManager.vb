@@ -74,7 +74,7 @@ Public NotInheritable Class PriorityManager
     Public Shared Function GetAllPriorities() As List(Of Business.Priority)
         Dim sql As String = "SELECT * FROM [Priorities]"
         Dim dt As DataTable
-        dt = DataHandler.GetDataTable(sql.ToString)
+        dt = DataHandler.GetDataTable(sql)
         Dim dr As DataRow = Nothing
         Dim col As New List(Of Business.Priority)
         For i As Integer = 0 To dt.Rows.Count - 1
@@ -119,7 +119,6 @@ Public NotInheritable Class PriorityManager
             Dim sql As New StringBuilder
             sql.Append("DELETE * FROM [Priorities] WHERE ")
             sql.Append(" [PriorityID]=" & PriorityID.ToString)
-            Dim dt As DataTable
             DataHandler.Update(sql.ToString)
         Catch ex As System.Exception
             Throw
@@ -131,7 +130,6 @@ Public NotInheritable Class PriorityManager
         Dim sql As New StringBuilder
         sql.Append("DELETE * FROM [Priorities] WHERE ")
         sql.Append(WhereSQL)
-        Dim dt As DataTable
         DataHandler.Update(sql.ToString)
     End Sub
 

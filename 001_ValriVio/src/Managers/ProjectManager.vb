@@ -247,25 +247,25 @@ Public NotInheritable Class ProjectManager
 				( _
 				CType ( Utility.NullToZero ( dataRow("TaskID") ), Integer ), _
 				CType ( Utility.NullToZero ( dataRow("CategoryID") ), Integer ), _
-				CType ( Utility.NullToString ( dataRow("Comments") ), String ), _
-				CType ( Utility.NullToDate ( dataRow("DateCompleted") ), DateTime ), _
-				CType ( Utility.NullToDate ( dataRow("DateModified") ), DateTime ), _
-				CType ( Utility.NullToDate ( dataRow("Datestamp") ), DateTime ), _
-				CType ( Utility.NullToString ( dataRow("Description") ), String ), _
-				CType ( Utility.NullToDate ( dataRow("DueDate") ), DateTime ), _
-				CType ( Utility.NullToZero ( dataRow("Duration") ), Double ), _
-				CType ( Utility.NullToZero ( dataRow("EstimatedHours") ), Double ), _
-				CType ( Utility.NullToBool ( dataRow("IsDeleted") ), Boolean ), _
-				CType ( Utility.NullToString ( dataRow("Name") ), String ), _
-				CType ( Utility.NullToString ( dataRow("Number") ), String ), _
+				Utility.NullToString ( dataRow("Comments") ), _
+				Utility.NullToDate ( dataRow("DateCompleted") ), _
+				Utility.NullToDate ( dataRow("DateModified") ), _
+				Utility.NullToDate ( dataRow("Datestamp") ), _
+				Utility.NullToString ( dataRow("Description") ), _
+				Utility.NullToDate ( dataRow("DueDate") ), _
+				Utility.NullToZero ( dataRow("Duration") ), _
+				Utility.NullToZero ( dataRow("EstimatedHours") ), _
+				Utility.NullToBool ( dataRow("IsDeleted") ), _
+				Utility.NullToString ( dataRow("Name") ), _
+				Utility.NullToString ( dataRow("Number") ), _
 				CType ( Utility.NullToZero ( dataRow("ParentID") ), Integer ), _
 				CType ( Utility.NullToZero ( dataRow("PriorityID") ), Integer ), _
-				CType ( Utility.NullToZero ( dataRow("Progress") ), Double ), _
+				Utility.NullToZero ( dataRow("Progress") ), _
 				CType ( Utility.NullToZero ( dataRow("ProjectID") ), Integer ), _
 				CType ( Utility.NullToZero ( dataRow("Risk") ), Integer ), _
-				CType ( Utility.NullToDate ( dataRow("StartDate") ), DateTime ), _
+				Utility.NullToDate ( dataRow("StartDate") ), _
 				CType ( Utility.NullToZero ( dataRow("StateID") ), Integer ), _
-				CType ( Utility.NullToString ( dataRow("Summary") ), String ), _
+				Utility.NullToString ( dataRow("Summary") ), _
 				CType ( Utility.NullToZero ( dataRow("UserID") ), Integer ) _
 				) _
 			)

@@ -30,12 +30,12 @@ Public NotInheritable Class StateManager
 
         SQL.Append(" [StateID]=" & StateID.ToString)
 
-        Dim it As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        Dim dt As DataTable = DataHandler.GetDataTable(SQL.ToString)
 
         Dim row As DataRow = Nothing
 
-        If it.Rows.Count = 0 Then Return Nothing
-        row = it.Rows(0)
+        If dt.Rows.Count = 0 Then Return Nothing
+        row = dt.Rows(0)
 
         Dim biz As ValriVio.Business.State = New ValriVio.Business.State
 
@@ -55,16 +55,16 @@ Public NotInheritable Class StateManager
 
         SQL.Append(WhereSQL)
 
-        Dim it As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        Dim dt As DataTable = DataHandler.GetDataTable(SQL.ToString)
 
         Dim row As DataRow = Nothing
 
         Dim bizList As List(Of ValriVio.Business.State) = New List(Of ValriVio.Business.State)
 
         Dim i As Integer
-        For i = 0 To it.Rows.Count - 1
+        For i = 0 To dt.Rows.Count - 1
 
-            row = it.Rows(i)
+            row = dt.Rows(i)
 
             Dim biz As ValriVio.Business.State = New ValriVio.Business.State
 
@@ -88,7 +88,7 @@ Public NotInheritable Class StateManager
 
         SQL.Append(WhereSQL)
 
-        Dim it As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        Dim dt As DataTable = DataHandler.GetDataTable(SQL.ToString)
 
         Dim row As DataRow = Nothing
 
@@ -96,9 +96,9 @@ Public NotInheritable Class StateManager
 
         Dim i As Integer
         Dim rowDet As StateRow = Nothing
-        For i = 0 To it.Rows.Count - 1
+        For i = 0 To dt.Rows.Count - 1
 
-            row = it.Rows(i)
+            row = dt.Rows(i)
 
             rowDet = table.NewStateRow
 
@@ -120,16 +120,16 @@ Public NotInheritable Class StateManager
 
         SQL.Append("SELECT * FROM [States]")
 
-        Dim it As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        Dim dt As DataTable = DataHandler.GetDataTable(SQL.ToString)
 
         Dim row As DataRow = Nothing
 
         Dim bizList As List(Of ValriVio.Business.State) = New List(Of ValriVio.Business.State)
 
         Dim i As Integer
-        For i = 0 To it.Rows.Count - 1
+        For i = 0 To dt.Rows.Count - 1
 
-            row = it.Rows(i)
+            row = dt.Rows(i)
 
             Dim biz As ValriVio.Business.State = New ValriVio.Business.State
 
@@ -241,16 +241,16 @@ Public NotInheritable Class StateManager
 
         SQL.Append(" [Tasks].[StateID]=" & biz.StateID.ToString)
 
-        Dim it As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        Dim dt As DataTable = DataHandler.GetDataTable(SQL.ToString)
 
         Dim bizList As List(Of ValriVio.Business.Task) = New List(Of ValriVio.Business.Task)
 
         Dim row As DataRow = Nothing
 
         Dim i As Integer
-        For i = 0 To it.Rows.Count - 1
+        For i = 0 To dt.Rows.Count - 1
 
-            row = it.Rows(i)
+            row = dt.Rows(i)
 
             Dim nID As Integer = Utility.NullToZero(row("TaskID"))
             Dim nCategoryID As Integer = Utility.NullToZero(row("CategoryID"))
@@ -289,9 +289,9 @@ Public NotInheritable Class StateManager
 
         SQL.Append("SELECT * FROM [States]")
 
-        Dim it As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        Dim dt As DataTable = DataHandler.GetDataTable(SQL.ToString)
 
-        Return it.Rows.Count
+        Return dt.Rows.Count
 
     End Function
 

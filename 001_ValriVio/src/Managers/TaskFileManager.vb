@@ -30,12 +30,12 @@ Public NotInheritable Class TaskFileManager
 
         SQL.Append(" [TaskFileID]=" & TaskFileID.ToString)
 
-        Dim it As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        Dim dt As DataTable = DataHandler.GetDataTable(SQL.ToString)
 
         Dim row As DataRow = Nothing
 
-        If it.Rows.Count = 0 Then Return Nothing
-        row = it.Rows(0)
+        If dt.Rows.Count = 0 Then Return Nothing
+        row = dt.Rows(0)
 
         Dim biz As ValriVio.Business.TaskFile = New ValriVio.Business.TaskFile
 
@@ -57,16 +57,16 @@ Public NotInheritable Class TaskFileManager
 
         SQL.Append(WhereSQL)
 
-        Dim it As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        Dim dt As DataTable = DataHandler.GetDataTable(SQL.ToString)
 
         Dim row As DataRow = Nothing
 
         Dim bizList As List(Of ValriVio.Business.TaskFile) = New List(Of ValriVio.Business.TaskFile)
 
         Dim i As Integer
-        For i = 0 To it.Rows.Count - 1
+        For i = 0 To dt.Rows.Count - 1
 
-            row = it.Rows(i)
+            row = dt.Rows(i)
 
             Dim biz As ValriVio.Business.TaskFile = New ValriVio.Business.TaskFile
 
@@ -92,7 +92,7 @@ Public NotInheritable Class TaskFileManager
 
         SQL.Append(WhereSQL)
 
-        Dim it As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        Dim dt As DataTable = DataHandler.GetDataTable(SQL.ToString)
 
         Dim row As DataRow = Nothing
 
@@ -100,9 +100,9 @@ Public NotInheritable Class TaskFileManager
 
         Dim i As Integer
         Dim rowDet As TaskFileRow = Nothing
-        For i = 0 To it.Rows.Count - 1
+        For i = 0 To dt.Rows.Count - 1
 
-            row = it.Rows(i)
+            row = dt.Rows(i)
 
             rowDet = table.NewTaskFileRow
 
@@ -126,16 +126,16 @@ Public NotInheritable Class TaskFileManager
 
         SQL.Append("SELECT * FROM [TaskFiles]")
 
-        Dim it As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        Dim dt As DataTable = DataHandler.GetDataTable(SQL.ToString)
 
         Dim row As DataRow = Nothing
 
         Dim bizList As List(Of ValriVio.Business.TaskFile) = New List(Of ValriVio.Business.TaskFile)
 
         Dim i As Integer
-        For i = 0 To it.Rows.Count - 1
+        For i = 0 To dt.Rows.Count - 1
 
-            row = it.Rows(i)
+            row = dt.Rows(i)
 
             Dim biz As ValriVio.Business.TaskFile = New ValriVio.Business.TaskFile
 
@@ -251,9 +251,9 @@ Public NotInheritable Class TaskFileManager
 
         SQL.Append("SELECT * FROM [TaskFiles]")
 
-        Dim it As DataTable = DataHandler.GetDataTable(SQL.ToString)
+        Dim dt As DataTable = DataHandler.GetDataTable(SQL.ToString)
 
-        Return it.Rows.Count
+        Return dt.Rows.Count
 
     End Function
 

@@ -321,10 +321,10 @@ Namespace Managers
                 Dim ProjectID As Integer = Utility.NullToZero(row("ProjectID"))
                 Dim Risk As Integer = Utility.NullToZero(row("Risk"))
                 Dim StartDate As Date = Utility.NullToDate(row("StartDate"))
-                Dim State As Integer = Utility.NullToZero(row("StateID"))
+                Dim StateID As Integer = Utility.NullToZero(row("StateID"))
                 Dim Summary As String = Utility.NullToString(row("Summary"))
                 Dim UserID As Integer = Utility.NullToZero(row("UserID"))
-                col.Add(New Business.Task(TaskID, CategoryID, Comments, DateCompleted, DateModified, Datestamp, Description, DueDate, Duration, EstimatedHours, IsDeleted, Name, Number, ParentID, PriorityID, Progress, ProjectID, Risk, StartDate, State, Summary, UserID))
+                col.Add(New Business.Task(TaskID, CategoryID, Comments, DateCompleted, DateModified, Datestamp, Description, DueDate, Duration, EstimatedHours, IsDeleted, Name, Number, ParentID, PriorityID, Progress, ProjectID, Risk, StartDate, StateID, Summary, UserID))
             Next
 
             Return col
