@@ -105,12 +105,12 @@ Public Class CategoryTable
         Me.Columns.Add(m_CategoryIDColumn)
         m_CategoryIDColumn.AllowDBNull = True
         m_CategoryIDColumn.Caption = "Category"
-        m_CategoryIDColumn.DefaultValue = CType(0, Integer)
+        m_CategoryIDColumn.DefaultValue = 0
         m_NameColumn = New DataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_NameColumn)
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
-        m_NameColumn.DefaultValue = CType(String.Empty, String)
+        m_NameColumn.DefaultValue = String.Empty
         Me.PrimaryKey = New DataColumn() {m_CategoryIDColumn}
     End Sub
 

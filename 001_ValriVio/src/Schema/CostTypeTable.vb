@@ -105,12 +105,12 @@ Public Class CostTypeTable
         Me.Columns.Add(m_CostTypeIDColumn)
         m_CostTypeIDColumn.AllowDBNull = True
         m_CostTypeIDColumn.Caption = "Cost Type"
-        m_CostTypeIDColumn.DefaultValue = CType(0, Integer)
+        m_CostTypeIDColumn.DefaultValue = 0
         m_NameColumn = New DataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_NameColumn)
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
-        m_NameColumn.DefaultValue = CType(String.Empty, String)
+        m_NameColumn.DefaultValue = String.Empty
         Me.PrimaryKey = New DataColumn() {m_CostTypeIDColumn}
     End Sub
 

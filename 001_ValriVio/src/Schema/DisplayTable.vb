@@ -113,17 +113,17 @@ Public Class DisplayTable
         Me.Columns.Add(m_DisplayIDColumn)
         m_DisplayIDColumn.AllowDBNull = True
         m_DisplayIDColumn.Caption = "Display"
-        m_DisplayIDColumn.DefaultValue = CType(0, Integer)
+        m_DisplayIDColumn.DefaultValue = 0
         m_DescriptionColumn = New DataColumn("Description", GetType(System.String), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_DescriptionColumn)
         m_DescriptionColumn.AllowDBNull = True
         m_DescriptionColumn.Caption = "Description"
-        m_DescriptionColumn.DefaultValue = CType(String.Empty, String)
+        m_DescriptionColumn.DefaultValue = String.Empty
         m_NameColumn = New DataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_NameColumn)
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
-        m_NameColumn.DefaultValue = CType(String.Empty, String)
+        m_NameColumn.DefaultValue = String.Empty
         Me.PrimaryKey = New DataColumn() {m_DisplayIDColumn}
     End Sub
 

@@ -145,7 +145,7 @@ Public Class ExpenseTable
         Me.Columns.Add(m_ExpenseIDColumn)
         m_ExpenseIDColumn.AllowDBNull = True
         m_ExpenseIDColumn.Caption = "Expense"
-        m_ExpenseIDColumn.DefaultValue = CType(0, Integer)
+        m_ExpenseIDColumn.DefaultValue = 0
         m_AmountColumn = New DataColumn("Amount", GetType(System.Double), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_AmountColumn)
         m_AmountColumn.AllowDBNull = True
@@ -155,7 +155,7 @@ Public Class ExpenseTable
         Me.Columns.Add(m_CostTypeIDColumn)
         m_CostTypeIDColumn.AllowDBNull = True
         m_CostTypeIDColumn.Caption = "Cost Type"
-        m_CostTypeIDColumn.DefaultValue = CType(0, Integer)
+        m_CostTypeIDColumn.DefaultValue = 0
         m_DateCreatedColumn = New DataColumn("DateCreated", GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_DateCreatedColumn)
         m_DateCreatedColumn.AllowDBNull = True
@@ -170,12 +170,12 @@ Public Class ExpenseTable
         Me.Columns.Add(m_NameColumn)
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
-        m_NameColumn.DefaultValue = CType(String.Empty, String)
+        m_NameColumn.DefaultValue = String.Empty
         m_TaskIDColumn = New DataColumn("TaskID", GetType(System.Int32), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_TaskIDColumn)
         m_TaskIDColumn.AllowDBNull = True
         m_TaskIDColumn.Caption = "Task"
-        m_TaskIDColumn.DefaultValue = CType(0, Integer)
+        m_TaskIDColumn.DefaultValue = 0
         Me.PrimaryKey = New DataColumn() {m_ExpenseIDColumn}
     End Sub
 

@@ -105,12 +105,12 @@ Public Class PersonTable
         Me.Columns.Add(m_PersonIDColumn)
         m_PersonIDColumn.AllowDBNull = True
         m_PersonIDColumn.Caption = "Person"
-        m_PersonIDColumn.DefaultValue = CType(0, Integer)
+        m_PersonIDColumn.DefaultValue = 0
         m_NameColumn = New DataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_NameColumn)
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
-        m_NameColumn.DefaultValue = CType(String.Empty, String)
+        m_NameColumn.DefaultValue = String.Empty
         Me.PrimaryKey = New DataColumn() {m_PersonIDColumn}
     End Sub
 

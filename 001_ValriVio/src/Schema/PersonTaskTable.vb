@@ -121,22 +121,22 @@ Public Class PersonTaskTable
         Me.Columns.Add(m_PersonTaskIDColumn)
         m_PersonTaskIDColumn.AllowDBNull = True
         m_PersonTaskIDColumn.Caption = "Person Task"
-        m_PersonTaskIDColumn.DefaultValue = CType(0, Integer)
+        m_PersonTaskIDColumn.DefaultValue = 0
         m_NameColumn = New DataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_NameColumn)
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
-        m_NameColumn.DefaultValue = CType(String.Empty, String)
+        m_NameColumn.DefaultValue = String.Empty
         m_PersonIDColumn = New DataColumn("PersonID", GetType(System.Int32), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_PersonIDColumn)
         m_PersonIDColumn.AllowDBNull = True
         m_PersonIDColumn.Caption = "Person"
-        m_PersonIDColumn.DefaultValue = CType(0, Integer)
+        m_PersonIDColumn.DefaultValue = 0
         m_TaskIDColumn = New DataColumn("TaskID", GetType(System.Int32), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_TaskIDColumn)
         m_TaskIDColumn.AllowDBNull = True
         m_TaskIDColumn.Caption = "Task"
-        m_TaskIDColumn.DefaultValue = CType(0, Integer)
+        m_TaskIDColumn.DefaultValue = 0
         Me.PrimaryKey = New DataColumn() {m_PersonTaskIDColumn}
     End Sub
 

@@ -121,22 +121,22 @@ Public Class PersonTeamTable
         Me.Columns.Add(m_PersonTeamIDColumn)
         m_PersonTeamIDColumn.AllowDBNull = True
         m_PersonTeamIDColumn.Caption = "Person Team"
-        m_PersonTeamIDColumn.DefaultValue = CType(0, Integer)
+        m_PersonTeamIDColumn.DefaultValue = 0
         m_NameColumn = New DataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_NameColumn)
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
-        m_NameColumn.DefaultValue = CType(String.Empty, String)
+        m_NameColumn.DefaultValue = String.Empty
         m_PersonIDColumn = New DataColumn("PersonID", GetType(System.Int32), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_PersonIDColumn)
         m_PersonIDColumn.AllowDBNull = True
         m_PersonIDColumn.Caption = "Person"
-        m_PersonIDColumn.DefaultValue = CType(0, Integer)
+        m_PersonIDColumn.DefaultValue = 0
         m_TeamIDColumn = New DataColumn("TeamID", GetType(System.Int32), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_TeamIDColumn)
         m_TeamIDColumn.AllowDBNull = True
         m_TeamIDColumn.Caption = "Team"
-        m_TeamIDColumn.DefaultValue = CType(0, Integer)
+        m_TeamIDColumn.DefaultValue = 0
         Me.PrimaryKey = New DataColumn() {m_PersonTeamIDColumn}
     End Sub
 

@@ -114,12 +114,12 @@ Public Class PriorityTable
         Me.Columns.Add(m_PriorityIDColumn)
         m_PriorityIDColumn.AllowDBNull = True
         m_PriorityIDColumn.Caption = "Priority"
-        m_PriorityIDColumn.DefaultValue = CType(0, Integer)
+        m_PriorityIDColumn.DefaultValue = 0
         m_NameColumn = New DataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_NameColumn)
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
-        m_NameColumn.DefaultValue = CType(String.Empty, String)
+        m_NameColumn.DefaultValue = String.Empty
         Me.PrimaryKey = New DataColumn() {m_PriorityIDColumn}
     End Sub
 

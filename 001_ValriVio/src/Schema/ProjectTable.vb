@@ -191,7 +191,7 @@ Public Class ProjectTable
         ' new rows start from the defaults set here.
         m_ProjectIDColumn.AllowDBNull = True
         m_ProjectIDColumn.Caption = "Project"
-        m_ProjectIDColumn.DefaultValue = CType(0, Integer)
+        m_ProjectIDColumn.DefaultValue = 0
         m_DateCreatedColumn = New DataColumn("DateCreated", GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_DateCreatedColumn)
         m_DateCreatedColumn.AllowDBNull = True
@@ -209,17 +209,17 @@ Public Class ProjectTable
         Me.Columns.Add(m_DescriptionColumn)
         m_DescriptionColumn.AllowDBNull = True
         m_DescriptionColumn.Caption = "Description"
-        m_DescriptionColumn.DefaultValue = CType(String.Empty, String)
+        m_DescriptionColumn.DefaultValue = String.Empty
         m_DisplayIDColumn = New DataColumn("DisplayID", GetType(System.Int32), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_DisplayIDColumn)
         m_DisplayIDColumn.AllowDBNull = True
         m_DisplayIDColumn.Caption = "Display"
-        m_DisplayIDColumn.DefaultValue = CType(0, Integer)
+        m_DisplayIDColumn.DefaultValue = 0
         m_FileUrlColumn = New DataColumn("FileUrl", GetType(System.String), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_FileUrlColumn)
         m_FileUrlColumn.AllowDBNull = True
         m_FileUrlColumn.Caption = "File Url"
-        m_FileUrlColumn.DefaultValue = CType(String.Empty, String)
+        m_FileUrlColumn.DefaultValue = String.Empty
         m_IsArchivedColumn = New DataColumn("IsArchived", GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_IsArchivedColumn)
         m_IsArchivedColumn.AllowDBNull = True
@@ -241,12 +241,12 @@ Public Class ProjectTable
         Me.Columns.Add(m_NameColumn)
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
-        m_NameColumn.DefaultValue = CType(String.Empty, String)
+        m_NameColumn.DefaultValue = String.Empty
         m_TeamIDColumn = New DataColumn("TeamID", GetType(System.Int32), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_TeamIDColumn)
         m_TeamIDColumn.AllowDBNull = True
         m_TeamIDColumn.Caption = "Team"
-        m_TeamIDColumn.DefaultValue = CType(0, Integer)
+        m_TeamIDColumn.DefaultValue = 0
         Me.PrimaryKey = New DataColumn() {m_ProjectIDColumn}
     End Sub
 

@@ -108,12 +108,12 @@ Public Class StateTable
         Me.Columns.Add(m_StateIDColumn)
         m_StateIDColumn.AllowDBNull = True
         m_StateIDColumn.Caption = "State"
-        m_StateIDColumn.DefaultValue = CType(0, Integer)
+        m_StateIDColumn.DefaultValue = 0
         m_NameColumn = New DataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_NameColumn)
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
-        m_NameColumn.DefaultValue = CType(String.Empty, String)
+        m_NameColumn.DefaultValue = String.Empty
         Me.PrimaryKey = New DataColumn() {m_StateIDColumn}
     End Sub
 

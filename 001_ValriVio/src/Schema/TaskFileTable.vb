@@ -133,22 +133,22 @@ Public Class TaskFileTable
         ' exist without a TaskID.
         m_TaskFileIDColumn.AllowDBNull = True
         m_TaskFileIDColumn.Caption = "Task File"
-        m_TaskFileIDColumn.DefaultValue = CType(0, Integer)
+        m_TaskFileIDColumn.DefaultValue = 0
         m_FileURLColumn = New DataColumn("FileURL", GetType(System.String), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_FileURLColumn)
         m_FileURLColumn.AllowDBNull = True
         m_FileURLColumn.Caption = "File U R L"
-        m_FileURLColumn.DefaultValue = CType(String.Empty, String)
+        m_FileURLColumn.DefaultValue = String.Empty
         m_NameColumn = New DataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_NameColumn)
         m_NameColumn.AllowDBNull = True
         m_NameColumn.Caption = "Name"
-        m_NameColumn.DefaultValue = CType(String.Empty, String)
+        m_NameColumn.DefaultValue = String.Empty
         m_TaskIDColumn = New DataColumn("TaskID", GetType(System.Int32), Nothing, System.Data.MappingType.Element)
         Me.Columns.Add(m_TaskIDColumn)
         m_TaskIDColumn.AllowDBNull = True
         m_TaskIDColumn.Caption = "Task"
-        m_TaskIDColumn.DefaultValue = CType(0, Integer)
+        m_TaskIDColumn.DefaultValue = 0
         Me.PrimaryKey = New DataColumn() {m_TaskFileIDColumn}
     End Sub
 
