@@ -45,7 +45,7 @@ Namespace Gui.Components
     Private m_EditorFilePath As String = String.Empty
     Private borderRect As NativeMethods.RECT
 
-    Public Event SendEditorDirtyEvent As SendEditorDirtyEventEventHandler
+    Public Event SendEditorDirtyEvent As EventHandler
 
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
 
@@ -62,12 +62,12 @@ Namespace Gui.Components
 
     End Property
 
-    Private Const AnInch As Double = 14.4
     ''' <summary>
     ''' Print bounds come in hundredths of an inch and FORMATRANGE wants twips (1440 per inch), so
     ''' each unit is 14.4 twips. A 100 margin (1 inch) becomes 1440.
     ''' </summary>
-    Private Const WM_USER As Integer = &H400S
+    Private Const TwipsPerHundredthInch As Double = 14.4
+    Private Const WM_USER As Integer = &H400
     ''' <summary>
     ''' 1024 + 57 = 1081.
     ''' </summary>
@@ -282,22 +282,22 @@ Namespace Gui.Components
         Dim retCode As IntPtr
         Dim wpar As IntPtr
         Dim lpar As IntPtr
-        Dim r As RECT
-        Dim rPage As RECT
+        Dim pageRect As RECT
+        Dim marginRect As RECT
 
         ' Calculate the area to render and print
-        rPage.Top = CInt(e.MarginBounds.Top * AnInch)
+        marginRect.Top = CInt(e.MarginBounds.Top * TwipsPerHundredthInch)
         ' fr.rc gets these margin bounds and fr.rcPage gets the page bounds below. Example: a 100
         ' left margin on an 850-wide page gives Left 1440 and Right 10800 here, against a page
         ' rect of 0 to 12240.
-        rPage.Bottom = CInt(e.MarginBounds.Bottom * AnInch)
-        rPage.Left = CInt(e.MarginBounds.Left * AnInch)
-        rPage.Right = CInt(e.MarginBounds.Right * AnInch)
+        marginRect.Bottom = CInt(e.MarginBounds.Bottom * TwipsPerHundredthInch)
+        marginRect.Left = CInt(e.MarginBounds.Left * TwipsPerHundredthInch)
+        marginRect.Right = CInt(e.MarginBounds.Right * TwipsPerHundredthInch)
         ' create paper dimensions
-        r.Top = CInt(e.PageBounds.Top * AnInch)
-        r.Bottom = CInt(e.PageBounds.Bottom * AnInch)
-        r.Left = CInt(e.PageBounds.Left * AnInch)
-        r.Right = CInt(e.PageBounds.Right * AnInch)
+        pageRect.Top = CInt(e.PageBounds.Top * TwipsPerHundredthInch)
+        pageRect.Bottom = CInt(e.PageBounds.Bottom * TwipsPerHundredthInch)
+        pageRect.Left = CInt(e.PageBounds.Left * TwipsPerHundredthInch)
+        pageRect.Right = CInt(e.PageBounds.Right * TwipsPerHundredthInch)
 
         'Get a device context (printer)
         hdc = e.Graphics.GetHdc
@@ -307,8 +307,8 @@ Namespace Gui.Components
         fr.hdc = hdc                    ' Use the same DC for measuring and rendering
         fr.hdcTarget = hdc              ' Point at printer hDC
         'With paper margins
-        fr.rc = rPage                   ' Indicate the area on page to print
-        fr.rcPage = r                   ' Indicate size of page
+        fr.rc = marginRect              ' Indicate the area on page to print
+        fr.rcPage = pageRect            ' Indicate size of page
 
         ' Non-Zero wParam means render, Zero means measure
         wpar = New IntPtr(1)
@@ -372,7 +372,7 @@ Namespace Gui.Components
     ''' If file exist, a number is added to filename
     ''' </remarks>
     Public Function VerifyFileName(ByVal FullPath As String) As String
-        Dim Done As Boolean
+        Dim Searching As Boolean
         Dim strPath, strExtension, strFileName As String
 
         strFileName = System.IO.Path.GetFileNameWithoutExtension(FullPath)
@@ -382,18 +382,18 @@ Namespace Gui.Components
         'If no file exists with the same name return in the same name
         If Not AlreadyExist(FullPath) Then Return FullPath
         Dim i As Integer = 1
-        Done = True
+        Searching = True
         ' Appends 1, 2, 3... before the extension until a free name is found. If "Note.rtf" and
         ' "Note1.rtf" both exist, the result is "Note2.rtf". The loop has no upper bound.
         Do
 
             If Not AlreadyExist(strPath & Path.DirectorySeparatorChar & strFileName & i.ToString & strExtension) Then
                 strFileName = strFileName & i.ToString & strExtension
-                Done = False
+                Searching = False
                 Exit Do
             End If
             i = i + 1
-        Loop While Done = True
+        Loop While Searching = True
         Return strPath & Path.DirectorySeparatorChar & strFileName
     End Function
 
@@ -463,21 +463,21 @@ Namespace Gui.Components
     ''' <summary>
     ''' Method for clearing (Rtf Content of ) Document
     ''' </summary>
-    Private Sub Clear1()
+    Private Sub ClearDocument()
         MyBase.Clear()
     End Sub
 
     ''' <summary>
     ''' Method for copying selected region to Clipboard
     ''' </summary>
-    Private Sub Copy1()
+    Private Sub CopySelection()
         MyBase.Copy()
     End Sub
 
     ''' <summary>
     ''' Method for removing selected region and placing it in Clipboard
     ''' </summary>
-    Private Sub Cut1()
+    Private Sub CutSelection()
         MyBase.Cut()
     End Sub
 
@@ -511,7 +511,7 @@ Namespace Gui.Components
     ''' <remarks>Example: Open("c:\Temp\DoomBar.Rtf")</remarks>
     Public Sub OpenFile(Optional ByVal FileName As String = "")
         Try
-            Dim mFilter As String = "Rich Text Format (*.rtf)|*.rtf|Text Format (*.txt)|*.txt"
+            Dim fileFilter As String = "Rich Text Format (*.rtf)|*.rtf|Text Format (*.txt)|*.txt"
 
             If FileName.Length <= 0 Then
 
@@ -520,7 +520,7 @@ Namespace Gui.Components
                     With ofd
                         .InitialDirectory = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
                         .Multiselect = False
-                        .Filter = mFilter
+                        .Filter = fileFilter
                         .FilterIndex = 1
                         If .ShowDialog() = Windows.Forms.DialogResult.OK And .FileName.Length > 0 Then
                             ' Only the dialog path updates IsNew and EditorFilePath. A FileName
@@ -528,12 +528,12 @@ Namespace Gui.Components
                             IsNew = False
                             FileName = .FileName
                             EditorFilePath = Path.GetFullPath(FileName)
-                            LoadFile1(FileName)
+                            LoadDocument(FileName)
                         End If
                     End With
                 End Using
             Else
-                LoadFile1(FileName)
+                LoadDocument(FileName)
             End If
 
         Catch ioex As System.InvalidOperationException
@@ -557,7 +557,7 @@ Namespace Gui.Components
     ''' </summary>
     ''' <param name="Filename"></param>
     ''' <remarks>Helper method called by Open method</remarks>
-    Private Sub LoadFile1(ByVal Filename As String)
+    Private Sub LoadDocument(ByVal Filename As String)
         Try
             ' A new delegate for the same method compares equal, so RemoveHandler detaches the one
             ' added earlier. Loading then does not mark the document dirty.
@@ -595,7 +595,7 @@ Namespace Gui.Components
     ''' <summary>
     ''' Method for pasting contents of Clipboard into RichTextBox
     ''' </summary>
-    Private Sub Paste1()
+    Private Sub PasteClipboard()
         MyBase.Paste()
     End Sub
 
@@ -623,7 +623,7 @@ Namespace Gui.Components
     ''' <summary>
     ''' Method called by Redo Menu Item 
     ''' </summary>
-    Private Sub Redo1()
+    Private Sub RedoAction()
         MyBase.Redo()
     End Sub
 
@@ -631,10 +631,9 @@ Namespace Gui.Components
     ''' Method to save content into TempEditorFolder
     ''' </summary>
     Public Sub Save()
-        Dim PathToFile As String = m_EditorFilePath
-        ' Save writes to m_EditorFilePath, so for a new document the numbering in SaveFile1 still
+        ' Save writes to m_EditorFilePath, so for a new document the numbering in SaveDocument still
         ' applies.
-        SaveAs(PathToFile)
+        SaveAs(m_EditorFilePath)
     End Sub
 
     ''' <summary>
@@ -649,20 +648,19 @@ Namespace Gui.Components
                 Using sfd As New SaveFileDialog
                     With sfd
                         .InitialDirectory = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-                        Dim mFilter As String = "Rich Text Format (*.rtf)|*.rtf|Text Format (*.txt)|*.txt"
-                        .Filter = mFilter
+                        .Filter = "Rich Text Format (*.rtf)|*.rtf|Text Format (*.txt)|*.txt"
                         .FilterIndex = 1
 
                         If .ShowDialog() = Windows.Forms.DialogResult.OK And .FileName.Length > 0 Then
                             FileName = .FileName
-                            ' SaveFile1 reports its own errors; the catch below only silences
+                            ' SaveDocument reports its own errors; the catch below only silences
                             ' dialog failures.
-                            SaveFile1(FileName)
+                            SaveDocument(FileName)
                         End If
                     End With
                 End Using
             Else
-                SaveFile1(FileName)
+                SaveDocument(FileName)
             End If
 
         Catch ex As Exception
@@ -674,7 +672,7 @@ Namespace Gui.Components
     ''' </summary>
     ''' <param name="Filename">Proposed name for the Document</param>
     ''' <remarks>Called by Save and SaveAs methods </remarks>
-    Private Sub SaveFile1(ByVal Filename As String)
+    Private Sub SaveDocument(ByVal Filename As String)
 
         Dim UniqueFileName As String
         Try
@@ -694,7 +692,7 @@ Namespace Gui.Components
             IsDirty = False
             ' Later saves go to the file just written.
             EditorFilePath = UniqueFileName
-        Catch ioex As System.UnauthorizedAccessException
+        Catch aex As System.UnauthorizedAccessException
             MessageBox.Show("Sorry, you don't have the necessary permissions for creating a file here.", _
                             "Save File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch ex As Exception
@@ -715,7 +713,7 @@ Namespace Gui.Components
     ''' <summary>
     ''' Method for selecting all the contents of the document is Selected
     ''' </summary>
-    Private Sub SelectAll1()
+    Private Sub SelectAllText()
         MyBase.SelectAll()
     End Sub
 
@@ -738,11 +736,9 @@ Namespace Gui.Components
     ''' <summary>
     ''' Method to reverse last action
     ''' </summary>
-    Private Sub Undo1()
+    Private Sub UndoAction()
         MyBase.Undo()
     End Sub
-
-    Public Delegate Sub SendEditorDirtyEventEventHandler(ByVal sender As Object, ByVal e As System.EventArgs)
 
 
 #Region " Special Handling of RichtextBOX"
