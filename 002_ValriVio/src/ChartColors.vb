@@ -18,11 +18,11 @@ Friend Class ChartColors
     End Sub
 
     Public Function GetColor(ByVal Index As Integer) As Color
-        ' Indexes past the palette wrap. Alpha comes from VB's rounding division, e.g. 20 / 14 =
+        ' Indexes past the palette wrap. Brighten comes from VB's rounding division, e.g. 20 / 14 =
         ' 1.43 gives 1, so each channel is raised by 1; 7 / 14 = 0.5 rounds to 0.
         Dim cr As Color = Me.m_List(Index Mod Me.m_List.Length)
-        Dim Alpha As Integer = Index / Me.m_List.Length
-        If Alpha > 0 Then cr = Color.FromArgb(Math.Min(cr.R + Alpha, &HFF), Math.Min(cr.G + Alpha, &HFF), Math.Min(cr.B + Alpha, &HFF))
+        Dim Brighten As Integer = Index / Me.m_List.Length
+        If Brighten > 0 Then cr = Color.FromArgb(Math.Min(cr.R + Brighten, &HFF), Math.Min(cr.G + Brighten, &HFF), Math.Min(cr.B + Brighten, &HFF))
         Return cr
     End Function
 

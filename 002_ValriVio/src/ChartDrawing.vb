@@ -19,38 +19,38 @@ Friend Class ChartDrawing
         ' Shadows go from offset 3 down to 0, so nearer layers paint over farther ones, and all
         ' come before the items so the solid fills cover them.
         For i As Integer = ConstValues.ShadowSize To 0 Step -1
-            For Each i1 As ChartItem In Me.m_Parent.List
+            For Each item As ChartItem In Me.m_Parent.List
                 Dim rcShadow As Rectangle = New Rectangle(rc.Location, rc.Size)
                 rcShadow.Offset(i, i)
-                Dim shadow As New HatchBrush(Drawing2D.HatchStyle.Percent50, i1.Color)
-                If i1.IsExpanded Then
+                Dim shadow As New HatchBrush(Drawing2D.HatchStyle.Percent50, item.Color)
+                If item.IsExpanded Then
                     Dim rcShadow2 As Rectangle = New Rectangle(rcShadow.Location, rcShadow.Size)
-                    rcShadow2.Offset(i1.ExpandOffset.X, i1.ExpandOffset.Y)
-                    Me.DrawShape(g, shadow, rcShadow2, i1)
+                    rcShadow2.Offset(item.ExpandOffset.X, item.ExpandOffset.Y)
+                    Me.DrawShape(g, shadow, rcShadow2, item)
                 Else
-                    Me.DrawShape(g, shadow, rcShadow, i1)
+                    Me.DrawShape(g, shadow, rcShadow, item)
                 End If
                 shadow.Dispose()
             Next
         Next
 
-        For Each i1 As ChartItem In Me.m_Parent.List
+        For Each item As ChartItem In Me.m_Parent.List
             Dim rcExpand As Rectangle = New Rectangle(rc.Location, rc.Size)
-            Dim fill As New SolidBrush(i1.Color)
-            If i1.IsExpanded Then
-                rcExpand.Offset(i1.ExpandOffset.X, i1.ExpandOffset.Y)
+            Dim fill As New SolidBrush(item.Color)
+            If item.IsExpanded Then
+                rcExpand.Offset(item.ExpandOffset.X, item.ExpandOffset.Y)
                 ' HitTest also gets the unshifted area of an expanded item, so both its old and
                 ' shifted positions carry its colour there.
-                Me.DrawShape(HitTest, fill, rc, i1)
+                Me.DrawShape(HitTest, fill, rc, item)
             End If
             Dim b As Brush = Nothing
-            If (i1.IsOver) Then
-                b = New SolidBrush(i1.HighlightColor)
+            If (item.IsOver) Then
+                b = New SolidBrush(item.HighlightColor)
             Else
-                b = New LinearGradientBrush(rcExpand, i1.Color, i1.HighlightColor, LinearGradientMode.Horizontal)
+                b = New LinearGradientBrush(rcExpand, item.Color, item.HighlightColor, LinearGradientMode.Horizontal)
             End If
-            Me.DrawShape(g, b, rcExpand, i1)
-            Me.DrawShape(HitTest, fill, rcExpand, i1)
+            Me.DrawShape(g, b, rcExpand, item)
+            Me.DrawShape(HitTest, fill, rcExpand, item)
             b.Dispose()
             fill.Dispose()
         Next
@@ -131,17 +131,17 @@ Friend Class BarDrawing
         If rc.Width <= 1 Or rc.Height <= 1 Then Exit Sub
 
         Dim Start As Single = 0
-        For Each i2 As ChartItem In Me.m_Parent.List
-            i2.StartPos = Start
+        For Each item As ChartItem In Me.m_Parent.List
+            item.StartPos = Start
             ' For example, a value of 25 out of a total of 100 on a 200-pixel height gives 50
             ' pixels.
-            i2.SweepSize = CSng(i2.Value * rc.Height) / Me.m_Parent.TotalValue
+            item.SweepSize = CSng(item.Value * rc.Height) / Me.m_Parent.TotalValue
             ' Expanded bars move 10 pixels to the right.
-            i2.ExpandOffset = New Point(ConstValues.ExpandSize, 0)
+            item.ExpandOffset = New Point(ConstValues.ExpandSize, 0)
             ' CenterPoint is measured from the rectangle's origin, with Y counted up from its
             ' bottom edge.
-            i2.CenterPoint = New Point(rc.Width / 2, rc.Height - CInt(i2.StartPos + i2.SweepSize / 2))
-            Start += i2.SweepSize
+            item.CenterPoint = New Point(rc.Width / 2, rc.Height - CInt(item.StartPos + item.SweepSize / 2))
+            Start += item.SweepSize
         Next
     End Sub
 

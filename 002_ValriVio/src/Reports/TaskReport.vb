@@ -171,9 +171,9 @@ Namespace Reports
         p.TopLevel = True
 
         Dim Row As Row = Nothing
-        Dim col2, col3, col4, col5, col6, col7, col8, col9, col10, col11, col12, col13, col14, col15, col16, col17, col18, col19, col20, col21, col22, col23 As Cell
+        Dim nameCell, dateCompletedCell, numberCell, commentsCell, taskIdCell, categoryCell, dateModifiedCell, datestampCell, descriptionCell, dueDateCell, durationCell, estimatedHoursCell, isDeletedCell, parentCell, priorityCell, progressCell, projectCell, riskCell, startDateCell, stateCell, summaryCell, userCell As Cell
         '----------------------------------------------------------------------------
-        Dim i As Integer = 1
+        Dim i As Integer
         For i = 0 To (taskList.Count - 1)
           If p.Escape Then
             Exit For
@@ -184,94 +184,94 @@ Namespace Reports
           Try
             Dim task As Task = taskList.Item(i)
 
-            col9 = New Cell
-            col9.Value = task.Name.ToString
-            col9.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col9)
-            col2 = New Cell
-            col2.Value = task.DateCompleted.ToString
-            col2.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col2)
-            col5 = New Cell
-            col5.Value = task.Number.ToString
-            col5.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col5)
-            col4 = New Cell
-            col4.Value = task.Comments.ToString
-            col4.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col4)
-            col22 = New Cell
-            col22.Value = task.TaskID.ToString
-            col22.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col22)
-            col3 = New Cell
-            If task.Category IsNot Nothing Then col3.Value = task.Category.Name.ToString
-            col3.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col3)
-            col6 = New Cell
-            col6.Value = task.DateModified.ToString
-            col6.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col6)
-            col7 = New Cell
-            col7.Value = task.Datestamp.ToString
-            col7.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col7)
-            col8 = New Cell
-            col8.Value = task.Description.ToString
-            col8.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col8)
-            col10 = New Cell
-            col10.Value = task.DueDate.ToString
-            col10.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col10)
-            col11 = New Cell
-            col11.Value = task.Duration.ToString
-            col11.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col11)
-            col12 = New Cell
-            col12.Value = task.EstimatedHours.ToString
-            col12.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col12)
-            col13 = New Cell
-            col13.Value = task.IsDeleted.ToString
-            col13.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col13)
-            col14 = New Cell
-            If task.Parent IsNot Nothing Then col14.Value = task.Parent.Name.ToString
-            col14.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col14)
-            col15 = New Cell
-            If task.Priority IsNot Nothing Then col15.Value = task.Priority.Name.ToString
-            col15.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col15)
-            col16 = New Cell
-            col16.Value = task.Progress.ToString
-            col16.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col16)
-            col17 = New Cell
-            If task.Project IsNot Nothing Then col17.Value = task.Project.Name.ToString
-            col17.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col17)
-            col18 = New Cell
-            col18.Value = task.Risk.ToString
-            col18.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col18)
-            col19 = New Cell
-            col19.Value = task.StartDate.ToString
-            col19.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col19)
-            col20 = New Cell
-            If task.State IsNot Nothing Then col20.Value = task.State.Name.ToString
-            col20.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col20)
-            col21 = New Cell
-            col21.Value = task.Summary.ToString
-            col21.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col21)
-            col23 = New Cell
-            If task.User IsNot Nothing Then col23.Value = task.User.Name.ToString
-            col23.CellType = CellTypeEnum.StringType
-            Row.Cells.Add(col23)
+            nameCell = New Cell
+            nameCell.Value = task.Name.ToString
+            nameCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(nameCell)
+            dateCompletedCell = New Cell
+            dateCompletedCell.Value = task.DateCompleted.ToString
+            dateCompletedCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(dateCompletedCell)
+            numberCell = New Cell
+            numberCell.Value = task.Number.ToString
+            numberCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(numberCell)
+            commentsCell = New Cell
+            commentsCell.Value = task.Comments.ToString
+            commentsCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(commentsCell)
+            taskIdCell = New Cell
+            taskIdCell.Value = task.TaskID.ToString
+            taskIdCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(taskIdCell)
+            categoryCell = New Cell
+            If task.Category IsNot Nothing Then categoryCell.Value = task.Category.Name.ToString
+            categoryCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(categoryCell)
+            dateModifiedCell = New Cell
+            dateModifiedCell.Value = task.DateModified.ToString
+            dateModifiedCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(dateModifiedCell)
+            datestampCell = New Cell
+            datestampCell.Value = task.Datestamp.ToString
+            datestampCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(datestampCell)
+            descriptionCell = New Cell
+            descriptionCell.Value = task.Description.ToString
+            descriptionCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(descriptionCell)
+            dueDateCell = New Cell
+            dueDateCell.Value = task.DueDate.ToString
+            dueDateCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(dueDateCell)
+            durationCell = New Cell
+            durationCell.Value = task.Duration.ToString
+            durationCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(durationCell)
+            estimatedHoursCell = New Cell
+            estimatedHoursCell.Value = task.EstimatedHours.ToString
+            estimatedHoursCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(estimatedHoursCell)
+            isDeletedCell = New Cell
+            isDeletedCell.Value = task.IsDeleted.ToString
+            isDeletedCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(isDeletedCell)
+            parentCell = New Cell
+            If task.Parent IsNot Nothing Then parentCell.Value = task.Parent.Name.ToString
+            parentCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(parentCell)
+            priorityCell = New Cell
+            If task.Priority IsNot Nothing Then priorityCell.Value = task.Priority.Name.ToString
+            priorityCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(priorityCell)
+            progressCell = New Cell
+            progressCell.Value = task.Progress.ToString
+            progressCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(progressCell)
+            projectCell = New Cell
+            If task.Project IsNot Nothing Then projectCell.Value = task.Project.Name.ToString
+            projectCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(projectCell)
+            riskCell = New Cell
+            riskCell.Value = task.Risk.ToString
+            riskCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(riskCell)
+            startDateCell = New Cell
+            startDateCell.Value = task.StartDate.ToString
+            startDateCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(startDateCell)
+            stateCell = New Cell
+            If task.State IsNot Nothing Then stateCell.Value = task.State.Name.ToString
+            stateCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(stateCell)
+            summaryCell = New Cell
+            summaryCell.Value = task.Summary.ToString
+            summaryCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(summaryCell)
+            userCell = New Cell
+            If task.User IsNot Nothing Then userCell.Value = task.User.Name.ToString
+            userCell.CellType = CellTypeEnum.StringType
+            Row.Cells.Add(userCell)
           Catch ex As Exception
             'Nothing
           End Try
