@@ -164,11 +164,9 @@ Public Class ProjectList
                 Exit Sub
             End If
             Dim i As Integer = 0
-            Dim row As DataGridViewRow = Nothing
             Dim item As Schema.ProjectRow
             Do While i <= ProjectsGrid1.SelectedRows.Count - 1
                 Try
-                    row = ProjectsGrid1.SelectedRows(i)
                     ' Each row's Tag must hold its Schema.ProjectRow. A row whose delete fails is
                     ' skipped, the rest are still tried, and the list is rebound once after the
                     ' loop.
@@ -266,7 +264,6 @@ Public Class ProjectList
             Dim document As New PrintDocument()
 
             AddHandler document.PrintPage, AddressOf PrintDocument1_PrintPage
-            Dim dataTable As Schema.ProjectTable = TryCast(ProjectsGrid1.DataSource, Schema.ProjectTable)
             ' A new printer per job starts its page and row counters fresh.
             DataGridPrinter1 = New DataGridPrinter(ProjectsGrid1, document)
             PrintDialog1.Document = document

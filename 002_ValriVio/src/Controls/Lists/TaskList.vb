@@ -170,11 +170,9 @@ Public Class TaskList
                 Exit Sub
             End If
             Dim i As Integer = 0
-            Dim row As DataGridViewRow = Nothing
             Dim item As Schema.TaskRow
             Do While i <= TasksGrid1.SelectedRows.Count - 1
                 Try
-                    row = TasksGrid1.SelectedRows(i)
                     ' Each row's Tag must hold its Schema.TaskRow. A row whose delete fails is
                     ' skipped, the rest are still tried, and the list is rebound once after the
                     ' loop.
@@ -276,7 +274,6 @@ Public Class TaskList
             Dim document As New PrintDocument()
 
             AddHandler document.PrintPage, AddressOf PrintDocument1_PrintPage
-            Dim dataTable As Schema.TaskTable = TryCast(TasksGrid1.DataSource, Schema.TaskTable)
             ' A new printer per job starts its page and row counters fresh.
             DataGridPrinter1 = New DataGridPrinter(TasksGrid1, document)
             PrintDialog1.Document = document

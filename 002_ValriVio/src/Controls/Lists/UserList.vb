@@ -67,13 +67,13 @@ Public Class UserList
     Public Sub Databind()
         Try
             Dim dt As Schema.UserTable
-            Dim SortSpec As String
-            SortSpec = "UserID >0"
+            Dim where As String
+            where = "UserID >0"
             If (m_Filter.Length > 0) Then
-                SortSpec = m_Filter
+                where = m_Filter
             End If
-            SortSpec &= " ORDER By " & Columns.User.Name
-            dt = Managers.UserManager.GetUserTableWhere(SortSpec)
+            where &= " ORDER By " & Columns.User.Name
+            dt = Managers.UserManager.GetUserTableWhere(where)
             UsersGrid1.DataBind(dt)
         Catch ex As Exception
             LogError.Write(ex.Message)
@@ -85,8 +85,7 @@ Public Class UserList
     ''' the current filter.
     ''' </summary>
     Public Sub Databind(ByVal e As Common.EventArgs)
-        Dim Domain As Common.Domains = e.Domain
-        Select Case Domain
+        Select Case e.Domain
             Case Common.Domains.Users
                 m_User = TryCast(e, UserEventArgs).User
                 m_Filter = Columns.User.UserIDColumn & "=" & m_User.UserID.ToString
@@ -134,18 +133,16 @@ Public Class UserList
                 Exit Sub
             End If
 
-            Dim selectedRowCount As Integer = 0
-            Dim dgvr As DataGridViewRow = Nothing
-            Do While selectedRowCount <= UsersGrid1.SelectedRows.Count - 1
+            Dim i As Integer = 0
+            Do While i <= UsersGrid1.SelectedRows.Count - 1
                 Try
-                    dgvr = UsersGrid1.SelectedRows.Item(selectedRowCount)
-                    Dim User As Schema.UserRow = CType(UsersGrid1.SelectedRows.Item(selectedRowCount).Tag, Schema.UserRow)
-                    Managers.UserManager.Delete(User.UserID)
+                    Dim userRow As Schema.UserRow = CType(UsersGrid1.SelectedRows.Item(i).Tag, Schema.UserRow)
+                    Managers.UserManager.Delete(userRow.UserID)
 
 
                 Catch ex As Exception
                 End Try
-                selectedRowCount += 1
+                i += 1
             Loop
             Databind()
 
@@ -193,10 +190,10 @@ Public Class UserList
             End If
             ' The index is saved before the dialog because the rebind below rebuilds the rows.
             m_SelectedIndex = UsersGrid1.SelectedRows.Item(0).Index
-            Dim User As Schema.UserRow = CType(UsersGrid1.SelectedRows.Item(0).Tag, Schema.UserRow)
+            Dim userRow As Schema.UserRow = CType(UsersGrid1.SelectedRows.Item(0).Tag, Schema.UserRow)
 
             Dim Frm As New Forms.Users.FrmEdit
-            Dim Usr As New Business.User(User)
+            Dim Usr As New Business.User(userRow)
             Frm.Databind(New UserEventArgs(Usr))
             Frm.ShowDialog()
             Frm.Dispose()
@@ -219,9 +216,6 @@ Public Class UserList
         Try
             Dim printDoc As New Drawing.Printing.PrintDocument()
             AddHandler printDoc.PrintPage, AddressOf PrintDocument1_PrintPage
-            Dim Users As Schema.UserTable
-            Users = TryCast(UsersGrid1.DataSource, Schema.UserTable)
-
             DataGridPrinter1 = New DataGridPrinter(UsersGrid1, printDoc)
             PrintDialog1.Document = printDoc
 

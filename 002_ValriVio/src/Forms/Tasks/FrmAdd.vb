@@ -114,7 +114,7 @@ Public Class FrmAdd
         ' three entries added in Load.
         e.Graphics.DrawImage(m_ImageList.Images(e.Index), New Point(e.Bounds.X, e.Bounds.Y))
         ' Text starts four pixels past the image width, e.g. a 16 px icon puts it at x = 20.
-        e.Graphics.DrawString(CStr(m_TextList(e.Index)), e.Font, Brushes.Black, CSng(m_ImageList.Images(e.Index).Width + 4), CSng(e.Bounds.Top + 1))
+        e.Graphics.DrawString(CStr(m_TextList(e.Index)), e.Font, Brushes.Black, m_ImageList.Images(e.Index).Width + 4, e.Bounds.Top + 1)
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click

@@ -53,7 +53,7 @@ Partial Class FrmEdit
         Me.lblHistorySummary = New System.Windows.Forms.Label
         Me.lvHistory = New System.Windows.Forms.ListView
         Me.chDateModified = New System.Windows.Forms.ColumnHeader
-        Me.chMofidifiedBy = New System.Windows.Forms.ColumnHeader
+        Me.chModifiedBy = New System.Windows.Forms.ColumnHeader
         Me.chAssignedTo = New System.Windows.Forms.ColumnHeader
         Me.PictureBox1 = New System.Windows.Forms.PictureBox
         Me.lblTaskNumberPrefix = New System.Windows.Forms.Label
@@ -276,7 +276,7 @@ Partial Class FrmEdit
         'lvHistory
         '
         resources.ApplyResources(Me.lvHistory, "lvHistory")
-        Me.lvHistory.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.chDateModified, Me.chMofidifiedBy, Me.chAssignedTo})
+        Me.lvHistory.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.chDateModified, Me.chModifiedBy, Me.chAssignedTo})
         Me.lvHistory.FullRowSelect = True
         Me.lvHistory.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.Nonclickable
         Me.lvHistory.HideSelection = False
@@ -290,9 +290,9 @@ Partial Class FrmEdit
         '
         resources.ApplyResources(Me.chDateModified, "chDateModified")
         '
-        'chMofidifiedBy
+        'chModifiedBy
         '
-        resources.ApplyResources(Me.chMofidifiedBy, "chMofidifiedBy")
+        resources.ApplyResources(Me.chModifiedBy, "chModifiedBy")
         '
         'chAssignedTo
         '
@@ -387,7 +387,7 @@ Partial Class FrmEdit
     Friend WithEvents lblTaskNumber As System.Windows.Forms.Label
     Friend WithEvents lvHistory As System.Windows.Forms.ListView
     Friend WithEvents chDateModified As System.Windows.Forms.ColumnHeader
-    Friend WithEvents chMofidifiedBy As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chModifiedBy As System.Windows.Forms.ColumnHeader
     Friend WithEvents txtHistorySummary As System.Windows.Forms.TextBox
     Friend WithEvents txtHistoryDescription As System.Windows.Forms.TextBox
     Friend WithEvents chAssignedTo As System.Windows.Forms.ColumnHeader

@@ -283,8 +283,7 @@ Partial Public Class FrmEdit
             ' come from t.User, so they show the same name.
             For Each t In proj.Tasks
                 u = t.User
-                Dim strArray() As String = New String() {t.DateModified.ToShortDateString, t.User.Name, u.Name}
-                item = New ListViewItem(strArray)
+                item = New ListViewItem(New String() {t.DateModified.ToShortDateString, t.User.Name, u.Name})
                 ' The task rides in Tag so the selection handler can show its details without a
                 ' lookup.
                 item.Tag = t

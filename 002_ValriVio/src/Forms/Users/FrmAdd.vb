@@ -23,7 +23,7 @@ Public Class FrmAdd
             If (UserExist(m_ActiveUser) = False) Then
                 ' The value returned by Insert is stored as UserID on the same object the caller
                 ' passed to Databind.
-                CType(m_ActiveUser, ValriVio.Models.User).UserID = ValriVio.Managers.UserManager.Insert(CType(m_ActiveUser, ValriVio.Models.User))
+                m_ActiveUser.UserID = ValriVio.Managers.UserManager.Insert(m_ActiveUser)
                 ValriVio.Common.Cache.Invalidate(ValriVio.Common.Domains.Users)
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
@@ -54,7 +54,7 @@ Public Class FrmAdd
     Private Function UserExist(ByVal NewUser As ValriVio.Business.User) As Boolean
         ' The name is wrapped in double quotes with embedded quotes doubled, so ab"c gives
         ' ="ab""c" in the filter.
-        Dim _where As String = ValriVio.Columns.User.Name & "=""" & CType(NewUser, ValriVio.Models.User).Name.Replace("""", """""") & """"
+        Dim _where As String = ValriVio.Columns.User.Name & "=""" & NewUser.Name.Replace("""", """""") & """"
 
         If (ValriVio.Managers.UserManager.GetUsersWhere(_where).Count = 0) Then
             Return False

@@ -119,10 +119,10 @@ Public Class FrmList
         If lbUsers.SelectedItem IsNot Nothing Then
 
             'Get the name of the user, so we can find the user in the cache
-            Dim UserName As UserFullNameAndID = CType(lbUsers.SelectedItem, UserFullNameAndID)
+            Dim selectedEntry As UserFullNameAndID = CType(lbUsers.SelectedItem, UserFullNameAndID)
 
             'Get the actual User object
-            Dim User As User = FindUser(UserName.UserFullName, UserName.UserID)
+            Dim User As User = FindUser(selectedEntry.UserFullName, selectedEntry.UserID)
 
             ' The selected user may have left the cache since the list was filled; in that case no
             ' edit form opens.
@@ -154,9 +154,7 @@ Public Class FrmList
     ''' </summary>
     Private Function FindUser(ByVal UserName As String, ByVal UserID As Integer) As User
 
-        Dim mbUser As User = Cache.AllUsers.Find(Function(biz) biz.UserID = UserID)
-
-        Return mbUser
+        Return Cache.AllUsers.Find(Function(biz) biz.UserID = UserID)
 
     End Function
 

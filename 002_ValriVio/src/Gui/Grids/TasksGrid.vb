@@ -88,13 +88,12 @@ Public Class TasksGrid
     Public Sub Reload()
         Dim sqlWhere As String = ValriVio.Columns.Task.TaskID & "<>0"
         If m_Filter.Length > 0 Then sqlWhere &= " AND " & m_Filter
-        Dim myTasks As Schema.TaskTable = Managers.TaskManager.GetTaskTableWhere(sqlWhere)
-        DataBind(myTasks)
+        DataBind(Managers.TaskManager.GetTaskTableWhere(sqlWhere))
     End Sub
 
 #Region " Datagrid Events "
 
-    Private Sub TasksGrid1_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
+    Private Sub TasksGrid_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
         'If the cell's column name equals "PriorityText", format it as an image
         If Me.Columns(e.ColumnIndex).Name = "PriorityText" Then
             FormatImage(e)
@@ -108,11 +107,11 @@ Public Class TasksGrid
         End If
     End Sub
 
-    Private Sub TasksGrid1_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.CurrentCellChanged
+    Private Sub TasksGrid_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.CurrentCellChanged
         ChangeCurrentCell()
     End Sub
 
-    Private Sub TasksGrid1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub TasksGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
             ShowTaskFormFromDataGrid()
         ElseIf e.KeyCode = Keys.Delete Then
@@ -122,8 +121,7 @@ Public Class TasksGrid
                 MessageBoxOptions.DefaultDesktopOnly)
             Me.Refresh()
             If MsgResult = DialogResult.Yes Then
-                Dim myTaskID As Integer = GetSelectedTaskID()
-                Dim myTask As Business.Task = Managers.TaskManager.GetByPrimaryKey(myTaskID)
+                Dim myTask As Business.Task = Managers.TaskManager.GetByPrimaryKey(GetSelectedTaskID())
                 If Not myTask Is Nothing Then
                     myTask.IsDeleted = True
                     Managers.TaskManager.Update(myTask)
@@ -135,7 +133,7 @@ Public Class TasksGrid
 
 #Region "Drag and Drop functionality"
 
-    Private Sub TasksGrid1_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
+    Private Sub TasksGrid_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
         If e.Data.GetDataPresent(DataFormats.Text) Then
             e.Effect = DragDropEffects.All
         Else
@@ -143,9 +141,9 @@ Public Class TasksGrid
         End If
     End Sub
 
-    Private Sub TasksGrid1_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
+    Private Sub TasksGrid_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
         If e.Data.GetDataPresent(DataFormats.Text) Then
-            Dim description As String = CType(e.Data.GetData("Text"), String)
+            Dim description As String = CType(e.Data.GetData(DataFormats.Text), String)
 
             Call CreateNew(description)
         End If
@@ -167,9 +165,7 @@ Public Class TasksGrid
                 Exit Sub
             End If
 
-            Dim selectedTaskID As Integer = GetSelectedTaskID()
-
-            Dim myTask As ValriVio.Business.Task = Managers.TaskManager.GetByPrimaryKey(selectedTaskID)
+            Dim myTask As ValriVio.Business.Task = Managers.TaskManager.GetByPrimaryKey(GetSelectedTaskID())
 
             If myTask Is Nothing Then
                 RaiseEvent TaskChanged(Me, Nothing)
