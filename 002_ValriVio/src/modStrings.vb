@@ -53,8 +53,7 @@ Module modStrings
     ''' </summary>
     Friend ReadOnly Property ParentDirectory() As String
         Get
-            Dim oInfo As New DirectoryInfo(Application.StartupPath)
-            Return oInfo.Parent.FullName
+            Return New DirectoryInfo(Application.StartupPath).Parent.FullName
         End Get
     End Property
 
@@ -125,8 +124,7 @@ Left(OrigString, lenCharsToRemove) = CharToTrim
     ''' </summary>
     Friend Function Randomizer(ByVal iStart As Integer, ByVal iEnd As Integer) As Integer
         Randomize()
-        Dim Temp As Single = iStart + ((Rnd() * (iEnd - iStart)))
-        Return CInt(Temp)
+        Return CInt(iStart + ((Rnd() * (iEnd - iStart))))
     End Function
 
     ''' <summary>
@@ -135,13 +133,13 @@ Left(OrigString, lenCharsToRemove) = CharToTrim
     ''' </summary>
     Friend Function FindWords(ByVal SearchIn As String, ByVal SearchValue As String) As Integer
         Try
-            Dim Temp As Integer = 0
+            Dim count As Integer = 0
             ' Singleline lets "." match line breaks; Multiline makes ^ and $ match at each line.
-            Dim exOld As New Regex(SearchValue, RegexOptions.IgnoreCase Or RegexOptions.Multiline Or RegexOptions.Singleline)
-            For Each mt As Match In exOld.Matches(SearchIn)
-                Temp += 1
+            Dim searchRegex As New Regex(SearchValue, RegexOptions.IgnoreCase Or RegexOptions.Multiline Or RegexOptions.Singleline)
+            For Each mt As Match In searchRegex.Matches(SearchIn)
+                count += 1
             Next
-            Return Temp
+            Return count
         Catch ex As Exception
 
         End Try
@@ -192,8 +190,8 @@ Left(OrigString, lenCharsToRemove) = CharToTrim
     Friend Function Contains(ByVal SearchIn As String, ByVal FindValue As String) As Integer
         Try
             Dim intCounter As Integer = 0
-            Dim exOld As New Regex(FindValue, RegexOptions.IgnoreCase Or RegexOptions.Multiline Or RegexOptions.Singleline)
-            For Each mt As Match In exOld.Matches(SearchIn)
+            Dim searchRegex As New Regex(FindValue, RegexOptions.IgnoreCase Or RegexOptions.Multiline Or RegexOptions.Singleline)
+            For Each mt As Match In searchRegex.Matches(SearchIn)
                 intCounter = intCounter + 1
             Next
             Return intCounter
@@ -335,11 +333,11 @@ Left(OrigString, lenCharsToRemove) = CharToTrim
     End Function
 
     ''' <summary>
-    ''' Appends matches from strDirectory and all subfolders to array. An access error shows a
+    ''' Appends matches from strDirectory and all subfolders to files. An access error shows a
     ''' message and skips only that folder's remaining work. When GetFiles fails, the folder's
     ''' subfolders are not searched; other exceptions propagate to the caller.
     ''' </summary>
-    Friend Sub RecursiveSearch(ByRef strDirectory As String, ByRef array As ArrayList, ByVal Pattern As String)
+    Friend Sub RecursiveSearch(ByRef strDirectory As String, ByRef files As ArrayList, ByVal Pattern As String)
         Dim astrFiles() As String
         Dim astrDirectories() As String
         Try
@@ -348,17 +346,17 @@ Left(OrigString, lenCharsToRemove) = CharToTrim
             MessageBox.Show(ex.Message, "Exception!", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
-        array.AddRange(astrFiles)
+        files.AddRange(astrFiles)
         Try
             astrDirectories = Directory.GetDirectories(strDirectory)
         Catch ex As System.UnauthorizedAccessException
             MessageBox.Show(ex.Message, "Exception!", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
-        Dim astrDirectory As String
-        For Each [astrDirectory] In astrDirectories
-            RecursiveSearch([astrDirectory], array, Pattern)
-        Next [astrDirectory]
+        Dim subDirectory As String
+        For Each subDirectory In astrDirectories
+            RecursiveSearch(subDirectory, files, Pattern)
+        Next subDirectory
     End Sub
 
     ''' <summary>

@@ -34,8 +34,7 @@ Friend NotInheritable Class Host
   Private Shared ReadOnly Property ParentDirectory() As String
     Get
       ' This assumes that the application is located in the appropriate \bin folder
-      Dim exeFolder As DirectoryInfo = New DirectoryInfo(Application.StartupPath)
-      Return exeFolder.Parent.FullName
+      Return New DirectoryInfo(Application.StartupPath).Parent.FullName
     End Get
   End Property
 
@@ -46,8 +45,6 @@ Friend NotInheritable Class Host
   End Sub
 
   Private Shared Sub InitializeClass()
-    Dim tmpConstruction As New System.Data.Common.DbConnectionStringBuilder
-
     Application.DoEvents()
     _ConnectionString = System.Configuration.ConfigurationManager.ConnectionStrings("dbTeam").ConnectionString
 

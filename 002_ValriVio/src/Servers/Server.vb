@@ -30,33 +30,33 @@ Friend NotInheritable Class Server
     Private Shared Sub OnRequestUser(ByRef e As DataRequestEventArgs)
         Try
 
-            Dim _User As User = MyCache.CurrentUser
+            Dim currentUser As User = MyCache.CurrentUser
 
-            If IsNothing(_User) Then
+            If IsNothing(currentUser) Then
 
                 Dim row As DataRow
                 Dim builder As New Text.StringBuilder
 
                 builder.Append("SELECT * FROM [Users]")
 
-                Dim rows As DataTable
+                Dim table As DataTable
 
-                rows = Host.GetDataTable(builder.ToString)
+                table = Host.GetDataTable(builder.ToString)
 
-                row = rows.Rows(0)
+                row = table.Rows(0)
 
-                _User = New User()
-                _User.UserID = Utility.NullToZero(row(Columns.User.UserID))
-                _User.DateStamp = Utility.NullToDate(row(Columns.User.DateStamp))
-                _User.Email = Utility.NullToString(row(Columns.User.Email))
-                _User.IsLocked = Utility.NullToBool(row(Columns.User.IsLocked))
-                _User.Name = Utility.NullToString(row(Columns.User.Name))
+                currentUser = New User()
+                currentUser.UserID = Utility.NullToZero(row(Columns.User.UserID))
+                currentUser.DateStamp = Utility.NullToDate(row(Columns.User.DateStamp))
+                currentUser.Email = Utility.NullToString(row(Columns.User.Email))
+                currentUser.IsLocked = Utility.NullToBool(row(Columns.User.IsLocked))
+                currentUser.Name = Utility.NullToString(row(Columns.User.Name))
 
-                MyCache.StoreUser(_User)
+                MyCache.StoreUser(currentUser)
 
             End If
 
-            e = New DataRequestEventArgs(DataLayerResult.Success, _User)
+            e = New DataRequestEventArgs(DataLayerResult.Success, currentUser)
 
         Catch ex As Exception
         End Try
@@ -65,11 +65,11 @@ Friend NotInheritable Class Server
     Private Shared Sub OnAddCredentials(ByRef e As DataRequestEventArgs)
         Try
             If Not Host.IsReady Then Throw New Exception
-            Dim SqlString As String, Pattern As String, Critea As String
+            Dim SqlString As String, Pattern As String, password As String
 
             SqlString = e.Request
             Pattern = "(\[Password\])='(.+?)'"
-            Critea = Regex.Match(SqlString, Pattern).Groups(2).ToString
+            password = Regex.Match(SqlString, Pattern).Groups(2).ToString
 
             e.Data = Host.Insert(SqlString, True)
         Catch ex As Exception
@@ -80,28 +80,27 @@ Friend NotInheritable Class Server
     Private Shared Sub OnRequestCredentials(ByRef e As DataRequestEventArgs)
         Try
             If Not Host.IsReady Then Throw New Exception
-            Dim UserTable As String, Selection As String
+            Dim nameCondition As String, passwordCondition As String
 
-            UserTable = e.Request.Split("|")(0).TrimEnd(" ")
-            Selection = e.Request.Split("|")(1).TrimStart(" ")
+            nameCondition = e.Request.Split("|")(0).TrimEnd(" ")
+            passwordCondition = e.Request.Split("|")(1).TrimStart(" ")
 
             Dim builder As New Text.StringBuilder
 
             builder.Append("SELECT * FROM [Users] WHERE ")
-            builder.Append(UserTable)
-            builder.Append(" AND " & Selection)
+            builder.Append(nameCondition)
+            builder.Append(" AND " & passwordCondition)
 
-            Dim sqlString = builder.ToString
-            Dim Rows As DataTable
+            Dim table As DataTable
 
-            Rows = Host.GetDataTable(sqlString)
-            If Rows.Rows.Count > 0 Then
+            table = Host.GetDataTable(builder.ToString)
+            If table.Rows.Count > 0 Then
 
                 Dim row As DataRow
 
-                row = Rows.Rows(0)
+                row = table.Rows(0)
                 If IsNothing(row) Then
-                    Rows = Nothing
+                    table = Nothing
                 Else
                     Dim User As New User()
                     User.UserID = Utility.NullToZero(row(Columns.User.UserID))
@@ -112,7 +111,7 @@ Friend NotInheritable Class Server
 
                     MyCache.StoreUser(User)
 
-                    e.Data = Rows.DataSet
+                    e.Data = table.DataSet
 
                 End If
 
@@ -156,11 +155,11 @@ Friend NotInheritable Class Server
     Private Shared Sub OnUpdateCredentials(ByRef e As DataRequestEventArgs)
         Try
             If Not Host.IsReady Then Throw New Exception
-            Dim SqlString As String, Pattern As String, Selection As String
+            Dim SqlString As String, Pattern As String, password As String
 
             SqlString = e.Request
             Pattern = "(\[Password\])='(.+?)'"
-            Selection = Regex.Match(SqlString, Pattern).Groups(2).ToString
+            password = Regex.Match(SqlString, Pattern).Groups(2).ToString
 
             e.Data = Host.Update(SqlString)
         Catch ex As Exception
