@@ -5,7 +5,7 @@ Imports ValriVio.Forms.Tasks
 
 ''' <summary>
 ''' The task dialogs and the tasks grid as a user reaches them: the main window's Tasks tab, its
-''' context menu, keys, double click and drops on its grid (P6 grid part, P7, P8).
+''' context menu, keys, double click and drops on its grid.
 ''' </summary>
 Public Class TaskDialogTests
     Implements IDisposable

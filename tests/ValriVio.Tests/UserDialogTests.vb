@@ -4,7 +4,7 @@ Imports ValriVio.Forms.Users
 Imports ValriVio.Managers
 
 ''' <summary>
-''' The user dialogs run as a user runs them (P10, P11, P12): fields filled, buttons clicked and
+''' The user dialogs run as a user runs them: fields filled, buttons clicked and
 ''' message boxes answered, on a fresh database.
 ''' </summary>
 Public Class UserDialogTests
