@@ -170,12 +170,17 @@ Public Class DatabaseTests
     <Fact>
     Public Sub DeleteReportsThatTheDatabaseIsUnavailable()
         AppDomain.CurrentDomain.SetData("DataDirectory", Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "missing") & Path.DirectorySeparatorChar)
-        For Each delete As Action In New Action() {Sub() CategoryManager.Delete(1), Sub() CostTypeManager.Delete(1), Sub() DisplayManager.Delete(1),
-                Sub() ExpenseManager.Delete(1), Sub() PersonManager.Delete(1), Sub() PersonTaskManager.Delete(1), Sub() PersonTeamManager.Delete(1),
-                Sub() PriorityManager.Delete(1), Sub() ProjectManager.Delete(1), Sub() StateManager.Delete(1), Sub() TaskFileManager.Delete(1),
-                Sub() TaskManager.Delete(1), Sub() TeamManager.Delete(1), Sub() UserManager.Delete(1)}
-            Assert.ThrowsAny(Of Exception)(delete)
-        Next
+        Try
+            For Each delete As Action In New Action() {Sub() CategoryManager.Delete(1), Sub() CostTypeManager.Delete(1), Sub() DisplayManager.Delete(1),
+                    Sub() ExpenseManager.Delete(1), Sub() PersonManager.Delete(1), Sub() PersonTaskManager.Delete(1), Sub() PersonTeamManager.Delete(1),
+                    Sub() PriorityManager.Delete(1), Sub() ProjectManager.Delete(1), Sub() StateManager.Delete(1), Sub() TaskFileManager.Delete(1),
+                    Sub() TaskManager.Delete(1), Sub() TeamManager.Delete(1), Sub() UserManager.Delete(1)}
+                Assert.ThrowsAny(Of Exception)(delete)
+            Next
+        Finally
+            ' The joined Server answers every later request too, so later tests get a database again.
+            Database.Ready()
+        End Try
     End Sub
 
 End Class
